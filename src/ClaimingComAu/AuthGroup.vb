@@ -1,0 +1,7 @@
+Imports System.Security.Cryptography
+Imports myPractice.Data
+Imports Newtonsoft.Json
+
+Namespace ClaimingComAu
+
+End Namespace

@@ -1,5 +1,5 @@
 Imports PelvaRio
-Namespace Global.ClaimingResults
+Namespace ClaimingResults
 ''' <summary>
 ''' Pairs a field name with a message; both are plain strings.
 ''' </summary>

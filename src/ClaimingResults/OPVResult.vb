@@ -1,0 +1,30 @@
+Namespace ClaimingResults
+    ''' <summary>
+    ''' Reply of an online patient verification.
+    ''' </summary>
+    Public Class OPVResult
+        Public Property status As New OPVStatus
+        Public Property patient As patient
+
+        Public Sub New()
+        End Sub
+
+        ''' <summary>
+        ''' Builds the status part for the card type ("Medicare" or "DVA").
+        ''' </summary>
+        Public Sub New(cardType As String)
+            If cardType = "Medicare" Then status.medicare = New OPVCardStatus
+            If cardType = "DVA" Then status.dva = New OPVCardStatus
+        End Sub
+    End Class
+
+    Public Class OPVStatus
+        Public Property medicare As OPVCardStatus
+        Public Property dva As OPVCardStatus
+    End Class
+
+    Public Class OPVCardStatus
+        Public Property code As Integer
+        Public Property message As String
+    End Class
+End Namespace

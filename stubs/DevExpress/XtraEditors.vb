@@ -1084,7 +1084,10 @@ Namespace DevExpress.XtraEditors
 
         ''' <summary>A value never set follows a new ValueUnchecked.</summary>
         Friend Sub OnValueUncheckedChanged(oldValue As Object, newValue As Object)
-            If Not _valueSet AndAlso SameValue(EditValue, oldValue) Then SetEditValueSilently(newValue)
+            If Not _valueSet AndAlso SameValue(EditValue, oldValue) Then
+                SetEditValueSilently(newValue)
+                _lastChecked = Checked
+            End If
         End Sub
 
         Private Sub CheckClicked(sender As Object, e As EventArgs)
@@ -1108,12 +1111,13 @@ Namespace DevExpress.XtraEditors
 
         Protected Overrides Sub UpdateDisplay()
             _check.Checked = Checked
-            _lastChecked = _check.Checked
         End Sub
 
         Protected Friend Overrides Sub OnPropertiesChanged()
             _check.Text = Properties.Caption
             RefreshDisplay()
+            ' A change of settings alone raises no CheckedChanged.
+            _lastChecked = Checked
         End Sub
 
         Protected Overrides Sub ApplyReadOnly()

@@ -299,6 +299,7 @@ Namespace DevExpress.XtraLayout
         Private _built As Boolean
         Private _initializing As Boolean
         Private ReadOnly _boxes As New List(Of GroupBox)
+        Private ReadOnly _labels As New List(Of LayoutControlItem)
 
         Public Property Root As LayoutControlGroup
         Public ReadOnly Property OptionsCustomizationForm As New CustomizationFormOptions
@@ -339,6 +340,7 @@ Namespace DevExpress.XtraLayout
                 For k = _boxes.Count - 1 To 0 Step -1
                     _boxes(k).SendToBack()
                 Next
+                WidenLabels()
                 Root.ApplyEnabled(False)
             Finally
                 ResumeLayout(True)
@@ -448,11 +450,31 @@ Namespace DevExpress.XtraLayout
                                                .Bounds = New Rectangle(left, c.Top, width, Math.Max(c.Height, 20))}
                     container.Controls.Add(lbl)
                     item.Label = lbl
+                    _labels.Add(item)
                     r = Rectangle.Union(r, lbl.Bounds)
                 End If
             End If
             Return r
         End Function
+
+        ''' <summary>
+        ''' Lets a label whose text is wider here than in the designer grow to the left, up to the
+        ''' nearest control on its row.
+        ''' </summary>
+        Private Sub WidenLabels()
+            For Each item In _labels
+                Dim lbl = item.Label, c = item.Control
+                Dim need = TextRenderer.MeasureText(lbl.Text, lbl.Font).Width + 2
+                If need <= lbl.Width Then Continue For
+                Dim limit = 0
+                For Each other As Control In lbl.Parent.Controls
+                    If other Is lbl OrElse other Is c OrElse TypeOf other Is Label OrElse TypeOf other Is GroupBox Then Continue For
+                    If other.Bottom > lbl.Top AndAlso other.Top < lbl.Bottom AndAlso other.Right <= lbl.Right Then limit = Math.Max(limit, other.Right + 2)
+                Next
+                Dim newLeft = Math.Max(limit, lbl.Right - need)
+                If newLeft < lbl.Left Then lbl.Bounds = Rectangle.FromLTRB(newLeft, lbl.Top, lbl.Right, lbl.Bottom)
+            Next
+        End Sub
 
         ''' <summary>Caption text with &lt;br&gt; as line breaks and other tags removed.</summary>
         Private Shared Function PlainText(s As String) As String

@@ -1,5 +1,5 @@
 Imports DevExpress.Xpo
-Imports vellaLix.Data
+Imports myPractice.Data
 Imports MPLicense.MPLicense
 Imports Newtonsoft.Json
 Imports System.Text
@@ -104,7 +104,7 @@ Public Class BulkBillClaim
                                         resultMessage = String.Format("No Referral defined for Item {0}. We require an Appointment Date and Referral to be defined to enable submission of a Medicare Claim", InvoiceItem.InvoiceItemCode)
                                         Return -1
                                     Else
-                                        _ItemReferral = UOW.GetObjectByKey(Of vellaLix.Data.Referral)(item._Appointment.AppointmentReferralGUID.ReferralGUID)
+                                        _ItemReferral = UOW.GetObjectByKey(Of myPractice.Data.Referral)(item._Appointment.AppointmentReferralGUID.ReferralGUID)
                                     End If
                                 End If
 
@@ -262,9 +262,9 @@ Public Class item
     <JsonIgnore> Public Property _ItemDescriptionMBS As String
     <JsonIgnore> Public Property _ScheduledFeeMBS As Decimal
     <JsonIgnore> Public Property _ItemNettPriceMP As Decimal
-    <JsonIgnore> Public Property _Appointment As vellaLix.Data.Appointments
-    <JsonIgnore> Public Property _Referral As vellaLix.Data.Referral
+    <JsonIgnore> Public Property _Appointment As myPractice.Data.Appointments
+    <JsonIgnore> Public Property _Referral As myPractice.Data.Referral
     <JsonIgnore> Public Property _ItemIndex As Integer
     <JsonIgnore> Public Property _InvoiceGUID As Guid
-    <JsonIgnore> Public Property _InvoiceItem As vellaLix.Data.InvoicesItems
+    <JsonIgnore> Public Property _InvoiceItem As myPractice.Data.InvoicesItems
 End Class

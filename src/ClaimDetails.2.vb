@@ -1,12 +1,12 @@
 Imports DevExpress.Xpo
 Imports System.Windows.Forms
 Imports MPLicense.businessObjects
-Imports vellaLix.Data
+Imports myPractice.Data
 
 Partial Public Class ClaimDetails
     Inherits System.Windows.Forms.Form
 
-    Sub New(ByRef ClaimInfo As MedicareBase, PaymentDetails As vellaLix.Data.PaymentDetails)
+    Sub New(ByRef ClaimInfo As MedicareBase, PaymentDetails As myPractice.Data.PaymentDetails)
         InitializeComponent()
         ' The form's result is Cancel unless something later sets it to OK.
         Me.DialogResult = DialogResult.Cancel
@@ -35,7 +35,7 @@ Partial Public Class ClaimDetails
         ' This unit of work is only read from and never committed.
         Dim uow As New UnitOfWork
 
-        _medicareClaimHistory = uow.GetObjectByKey(Of vellaLix.Data.MedicareClaimHistory)(medicareClaimHistoryGuid)
+        _medicareClaimHistory = uow.GetObjectByKey(Of myPractice.Data.MedicareClaimHistory)(medicareClaimHistoryGuid)
         LoadPostcodes()
         LoadForm(_medicareClaimHistory)
     End Sub
@@ -60,7 +60,7 @@ Partial Public Class ClaimDetails
     ''' History path: every section is filled from the saved row and locked, and the confirm box and
     ''' OK button are disabled, so this view cannot confirm a claim.
     ''' </summary>
-    Private Sub LoadForm(ByVal medicareClaimHistory As vellaLix.Data.MedicareClaimHistory)
+    Private Sub LoadForm(ByVal medicareClaimHistory As myPractice.Data.MedicareClaimHistory)
         LoadPatient(medicareClaimHistory)
         LoadClaimant(medicareClaimHistory)
         LoadFlags(medicareClaimHistory)
@@ -83,14 +83,14 @@ Partial Public Class ClaimDetails
     ''' Each saved history row holds one claimed item. All rows sharing the given row's
     ''' ClaimTransactionID make up the claim, and that includes the given row itself.
     ''' </summary>
-    Private Sub LoadItems(ByVal medicareClaimHistory As vellaLix.Data.MedicareClaimHistory)
+    Private Sub LoadItems(ByVal medicareClaimHistory As myPractice.Data.MedicareClaimHistory)
         Dim uow As New UnitOfWork
         ' A separate unit of work from the one in the constructor, so these rows are distinct
         ' object instances from _medicareClaimHistory.
-        Dim itemsCollection = New XPCollection(Of vellaLix.Data.MedicareClaimHistory)(uow, vellaLix.Data.MedicareClaimHistory.Fields.ClaimTransactionID = medicareClaimHistory.ClaimTransactionID)
+        Dim itemsCollection = New XPCollection(Of myPractice.Data.MedicareClaimHistory)(uow, myPractice.Data.MedicareClaimHistory.Fields.ClaimTransactionID = medicareClaimHistory.ClaimTransactionID)
         Dim li As New List(Of item)
         With li
-            For Each i As vellaLix.Data.MedicareClaimHistory In itemsCollection
+            For Each i As myPractice.Data.MedicareClaimHistory In itemsCollection
                 Dim _item As New item
                 ' Dental and pathology are created first because the nested fields below are
                 ' assigned through them.
@@ -166,7 +166,7 @@ Partial Public Class ClaimDetails
 
     End Sub
 
-    Private Sub LoadRequest(ByVal medicareClaimHistory As vellaLix.Data.MedicareClaimHistory)
+    Private Sub LoadRequest(ByVal medicareClaimHistory As myPractice.Data.MedicareClaimHistory)
         With medicareClaimHistory
             RequestDate.EditValue = .requestDate
             RequestOverrideCode.EditValue = .requestOverrideCode
@@ -185,7 +185,7 @@ Partial Public Class ClaimDetails
         lcgRequest.Enabled = True
     End Sub
 
-    Private Sub LoadReferral(ByVal medicareClaimHistory As vellaLix.Data.MedicareClaimHistory)
+    Private Sub LoadReferral(ByVal medicareClaimHistory As myPractice.Data.MedicareClaimHistory)
         With medicareClaimHistory
             ReferralDate.EditValue = .referralDate
             ReferralOverrideCode.EditValue = .referralOverrideCode
@@ -205,7 +205,7 @@ Partial Public Class ClaimDetails
         lcgReferral.Enabled = True
     End Sub
 
-    Private Sub LoadProvider(ByVal medicareClaimHistory As vellaLix.Data.MedicareClaimHistory)
+    Private Sub LoadProvider(ByVal medicareClaimHistory As myPractice.Data.MedicareClaimHistory)
         With medicareClaimHistory
             ProviderPayee.EditValue = .providerPayee
             ' The servicing provider box shows ServicingProviderID.
@@ -217,7 +217,7 @@ Partial Public Class ClaimDetails
         lcgProvider.Enabled = True
     End Sub
 
-    Private Sub LoadLocation(ByVal medicareClaimHistory As vellaLix.Data.MedicareClaimHistory)
+    Private Sub LoadLocation(ByVal medicareClaimHistory As myPractice.Data.MedicareClaimHistory)
         With medicareClaimHistory
             LocationName.EditValue = .locationName
             LocationType.EditValue = .locationType
@@ -228,7 +228,7 @@ Partial Public Class ClaimDetails
         lcgLocation.Enabled = True
     End Sub
 
-    Private Sub LoadClaimant(ByVal medicareClaimHistory As vellaLix.Data.MedicareClaimHistory)
+    Private Sub LoadClaimant(ByVal medicareClaimHistory As myPractice.Data.MedicareClaimHistory)
         With medicareClaimHistory
             ClaimantDateOfBirth.EditValue = .claimantDateOfBirth
             ClaimantAccountBSB.EditValue = .claimantBankBSB

@@ -64,7 +64,7 @@ Partial Public Class ClaimDetails
                 ' that address is removed.
                 If ClaimantAddressLine1.EditValue <> "" Or ClaimantAddressLine2.EditValue <> "" Or ClaimantAddressLocalityPostcode.EditValue IsNot Nothing Then
                     If .Addresses.Count = 0 Then
-                        .Addresses.Add(New Address(uow))
+                        .Addresses.Add(New myPractice.Data.Address(uow))
                     End If
                     .Addresses(0).AddressLine1 = ClaimantAddressLine1.EditValue
                     .Addresses(0).AddressLine2 = ClaimantAddressLine2.EditValue

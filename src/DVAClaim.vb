@@ -1,6 +1,6 @@
 Imports System.Text
 Imports PelvaRio.ClaimingResults
-Imports vellaLix.Data
+Imports myPractice.Data
 
 ''' <summary>
 ''' Builds a DVA claim on MedicareBase. PrepareDVA fills the fields from an invoice, and ProcessDVA
@@ -56,7 +56,7 @@ Public Class DVAClaim
                 Return -1
             End If
             With location
-                Dim locationRecord As vellaLix.Data.Locations = UOW.GetObjectByKey(Of Locations)(LocationId)
+                Dim locationRecord As myPractice.Data.Locations = UOW.GetObjectByKey(Of Locations)(LocationId)
                 ' With no location record, location.type stays unset, so the charge below falls to
                 ' Benefit85.
                 If Not IsNothing(locationRecord) Then
@@ -108,7 +108,7 @@ Public Class DVAClaim
                             ' The referral comes from the first appointment that has one. Later
                             ' appointments do not replace it.
                             If IsNothing(_ItemReferral) AndAlso Not IsNothing(it._Appointment.AppointmentReferralGUID) Then
-                                _ItemReferral = UOW.GetObjectByKey(Of Referral)(it._Appointment.AppointmentReferralGUID.ReferralGUID)
+                                _ItemReferral = UOW.GetObjectByKey(Of myPractice.Data.Referral)(it._Appointment.AppointmentReferralGUID.ReferralGUID)
                             End If
                             it._ItemDescriptionMBS = bi.Description
                             it._ScheduledFeeMBS = it.chargeAmount

@@ -1,7 +1,7 @@
 Imports DevExpress.Xpo
 Imports DevExpress.Data.Filtering
 Imports System.Globalization
-Imports vellaLix.Data
+Imports myPractice.Data
 
 ''' <summary>
 ''' Downloads the monthly DVA zip from the FTP site, replaces the DVAAlliedHealthItems table and
@@ -161,7 +161,7 @@ Public Class DVAUpdater
                     RaiseEvent ProgressUpdated("Importing new records - " & ImportedLines & " Of " & totalLines)
                 End If
 
-                Dim dvaItem As New vellaLix.Data.DVAAlliedHealthItems(Uow)
+                Dim dvaItem As New myPractice.Data.DVAAlliedHealthItems(Uow)
                 With dvaItem
                     ' Columns are read by position: 0 item number, 1 group, 2 fee, 3 description.
                     .ItemNum = dr(0).ToString
@@ -181,7 +181,7 @@ Public Class DVAUpdater
             RaiseEvent ProgressUpdated("Saving to database ...")
             Uow.CommitChanges()
 
-            Dim updatedMBS As New vellaLix.Data.MBSImportHistory(Uow)
+            Dim updatedMBS As New myPractice.Data.MBSImportHistory(Uow)
             With updatedMBS
                 .ImportedByUser = MPLicense.Config.GetUserID
                 ' Capped at 20 characters. UpdateItems finds this row by FileDate = LatestFile, so

@@ -4,7 +4,7 @@ Imports System.IO
 Imports Newtonsoft.Json
 Imports System.Net
 Imports ICSharpCode.SharpZipLib.Zip
-Imports vellaLix.Data
+Imports myPractice.Data
 Public Class MBSUpdater
     Implements IUpdater
     Public Event ProgressUpdated As IUpdater.ProgressUpdatedEventHandler Implements IUpdater.ProgressUpdated
@@ -196,7 +196,7 @@ Public Class MBSUpdater
     Public Property FileDate As String Implements IUpdater.FileDate
     Public Function UpdateItems() As Integer Implements IUpdater.UpdateItems
         RaiseEvent ProgressUpdated("Updating Products & Services ...")
-        Dim Items As New XPCollection(Of vellaLix.Data.Items)(Uow, New BinaryOperator(vellaLix.Data.Items.Fields.ItemCode, "", BinaryOperatorType.NotEqual))
+        Dim Items As New XPCollection(Of myPractice.Data.Items)(Uow, New BinaryOperator(myPractice.Data.Items.Fields.ItemCode, "", BinaryOperatorType.NotEqual))
         ProductsUpdated = 0
         For Each Item As Items In Items
             Dim MBS = Uow.GetObjectByKey(Of MBS)(Item.ItemCode)
@@ -246,7 +246,7 @@ Public Class MBSUpdater
         End Get
     End Property
     Private _uowMBS As UnitOfWork
-    Public Property Uow As UnitOfWork
+    Public Property Uow As UnitOfWork Implements IUpdater.Uow
         Get
             If _uowMBS Is Nothing Then
                 _uowMBS = New UnitOfWork(XpoDefault.DataLayer)
@@ -268,7 +268,7 @@ Public Class MBSUpdater
             If Importfiles IsNot Nothing AndAlso Importfiles.Count > 0 Then
                 ' "July 2024" converts to 1 July 2024, so the reminder appears only once that
                 ' month has begun and the items have not yet been updated.
-                If Importfiles(0).ItemsUpdated = Nothing AndAlso Today >= CType(LatestFile, Date) Then
+                If Importfiles(0).ItemsUpdated Is Nothing AndAlso Today >= CType(LatestFile, Date) Then
                     strReturn = "Needs to update Products & Services with MBS " & LatestFile & "."
                 End If
             Else

@@ -1,4 +1,4 @@
-Imports vellaLix.Data
+Imports myPractice.Data
 Imports DevExpress.Xpo
 Imports DevExpress.Data.Filtering
 
@@ -28,7 +28,7 @@ Public Class MedicareBase
     Friend payment As GeneralLedger
     Private _uOW As UnitOfWork
     Friend _authgroup As Integer
-    Friend _ItemReferral As Referral
+    Friend _ItemReferral As myPractice.Data.Referral
     Friend _claimResult As ClaimingResults.ClaimResult
     ''' <summary>
     ''' The claimant is left as Nothing unless it is assigned, and RecordResult checks for that.

@@ -2,6 +2,9 @@ Imports DevExpress.Xpo
 Imports DevExpress.Data.Filtering
 Imports myPractice.Data
 
+' XpoDefault.DataLayer is one shared setting, so test classes must not run side by side.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class DataLayerTests
     Public Sub New()
         XpoDefault.DataLayer = New InMemoryDataLayer

@@ -161,7 +161,7 @@ Public Class BulkBillClaim
             Dim jsonString As String = JsonConvert.SerializeObject(Me, Formatting.Indented, New JsonSerializerSettings() With {
             .NullValueHandling = NullValueHandling.Ignore,
             .DefaultValueHandling = DefaultValueHandling.Ignore})
-            Dim result As String = POST($"{WebMethods.BaseURL()}claim?auth_group={_authgroup}", jsonString, _authgroup)
+            Dim result As String = Main.POST($"{WebMethods.BaseURL()}claim?auth_group={_authgroup}", jsonString, _authgroup)
             Dim ClaimError As WebError = Nothing
             ' Any response body containing both substrings is read as a WebError, whatever else it
             ' holds. Otherwise it is read as a ClaimResult.

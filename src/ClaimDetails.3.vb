@@ -67,7 +67,7 @@ Partial Public Class ClaimDetails
             Me.PatientDvaAdlCognitiveBehavioralInd.EditValue = Converters.BoolConverterReverse(.patientDvaAdlCognitiveBehavioralInd)
             Me.PatientDvaAdlEatingInd.EditValue = Converters.BoolConverterReverse(.patientDvaAdlEatingInd)
             Me.PatientDvaAdlPersonalHygeineInd.EditValue = Converters.BoolConverterReverse(.patientDvaAdlPersonalHygieneInd)
-            Me.PatientDvaAdlToiletingContinenceInd.EditValue = Converters.BoolConverterReverse(.patientDvaAdlCognitiveBehavioralInd)
+            Me.PatientDvaAdlToiletingContinenceInd.EditValue = Converters.BoolConverterReverse(.patientDvaAdlToiletingContinenceInd)
             Me.PatientDvaAdlTool.EditValue = .patientDvaAdlTool
             Me.PatientDvaAdlTransferMobilityInd.EditValue = Converters.BoolConverterReverse(.patientDvaAdlTransferMobilityInd)
 
@@ -570,7 +570,7 @@ Partial Public Class ClaimDetails
 
         Dim isValid As Boolean = True
 
-        isValid = ValidateFields()
+        isValid = DxValidationProvider1.Validate() AndAlso ValidateFields()
 
         If isValid Then
             isValid = ValidateNumber()
@@ -647,7 +647,7 @@ Partial Public Class ClaimDetails
                 ' the Postcode fields.
                 If Not IsNothing(.address) AndAlso Not IsNothing(Me.PatientAddressLocalityPostcode.EditValue) Then
                     .address.locality = Me.PatientAddressLocalityPostcode.GetColumnValue("Suburb")
-                    .address.postcode = Me.PatientAddressLocalityPostcode.GetColumnValue("Postcode")
+                    .address.postcode = Me.PatientAddressLocalityPostcode.GetColumnValue("Postcode_")
                 End If
 
                 ' Date of birth and gender are written back even when their editors are disabled,

@@ -45,7 +45,7 @@ Partial Public Class ClaimDetails
                 .patient.name.family = PatientNameFamily.EditValue
                 ' The cleaned number is kept on the request because it is compared with the number
                 ' the service returns.
-                .patient.medicare.number = CleanupMedicareNumber(PatientMedicareNumber.EditValue)
+                .patient.medicare.number = Main.CleanupMedicareNumber(PatientMedicareNumber.EditValue)
                 .patient.medicare.ref = PatientMedicareReference.EditValue
             End With
             Dim r As ClaimingResults.OPVResult = Main.OPV(opvRequest, "")
@@ -71,7 +71,7 @@ Partial Public Class ClaimDetails
                 .patient.name.family = PatientNameFamily.EditValue
                 ' DVA numbers go through the same cleanup as Medicare numbers before being sent
                 ' and compared.
-                .patient.dva.number = CleanupMedicareNumber(PatientDvaNumber.EditValue)
+                .patient.dva.number = Main.CleanupMedicareNumber(PatientDvaNumber.EditValue)
             End With
             Dim r As ClaimingResults.OPVResult = Main.OPV(opvRequest, "")
             If IsNothing(r) Then

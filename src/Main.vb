@@ -57,7 +57,7 @@ Public Class Main
             If authGroupId = 0 Then
                 ' A missing registry value counts as "v1".
                 If MPLicense.Config.GetRegistryValue("ClaimingAPIVersion", "v1") = "v1" Then
-                    Dim medicareLicense = JsonConvert.DeserializeObject(Of MedicareLicense)(MedicareLicense.Decrypt(Utils.GetMedicareLicense()))
+                    Dim medicareLicense As MedicareLicense = JsonConvert.DeserializeObject(Of MedicareLicense)(MedicareLicense.Decrypt(Utils.GetMedicareLicense()))
                     ' Every active license is requested in turn, so with several active licenses
                     ' the token from the last one in the list is the one kept.
                     For Each authGroupLicense As AuthGroupLicense In medicareLicense.authGroupLicenses
@@ -68,7 +68,7 @@ Public Class Main
                     _claimingOAuthResult = WebMethods.GetAccessToken("YOUR_CLIENT_ID", "YOUR_CLIENT_SECRET")
                 End If
             Else
-                Dim medicareLicense = JsonConvert.DeserializeObject(Of MedicareLicense)(MedicareLicense.Decrypt(Utils.GetMedicareLicense()))
+                Dim medicareLicense As MedicareLicense = JsonConvert.DeserializeObject(Of MedicareLicense)(MedicareLicense.Decrypt(Utils.GetMedicareLicense()))
                 For Each authGroupLicense As AuthGroupLicense In medicareLicense.authGroupLicenses
                     If authGroupLicense.id = authGroupId Then _claimingOAuthResult = WebMethods.GetAccessToken(authGroupLicense.clientid, authGroupLicense.clientsecret)
                 Next
@@ -612,7 +612,7 @@ Public Class Main
 
     Public Shared Function ProviderAdd(pd As ProviderDetails) As String
 
-        Dim prov As New Provider
+        Dim prov As New ClaimingComAu.Provider
 
         Dim responseString As String = prov.Add(pd)
 
@@ -627,7 +627,7 @@ Public Class Main
 
     Public Shared Function ProviderUpdate(pd As ProviderDetails) As String
 
-        Dim prov As New Provider
+        Dim prov As New ClaimingComAu.Provider
 
         Dim responseString As String = prov.Update(pd)
 
@@ -664,7 +664,7 @@ Public Class Main
             End Try
             cert = Nothing
         Else
-            Dim medicareLicense = JsonConvert.DeserializeObject(Of MedicareLicense)(MedicareLicense.Decrypt(Utils.GetMedicareLicense()))
+            Dim medicareLicense As MedicareLicense = JsonConvert.DeserializeObject(Of MedicareLicense)(MedicareLicense.Decrypt(Utils.GetMedicareLicense()))
             If Not medicareLicense Is Nothing Then
                 For Each authGroupLicense As AuthGroupLicense In medicareLicense.authGroupLicenses
                     responseString = WebMethods.WebGET(url, AccessToken(authGroupLicense.id))

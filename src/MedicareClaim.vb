@@ -116,7 +116,8 @@ Public Class MedicareClaim
                             End If
                             anItem._InvoiceGUID = Me.invoice.GLGUID
                             anItem._InvoiceItem = it
-                            anItem._ItemIndex = index + 1
+                            index += 1
+                            anItem._ItemIndex = index
                             .Add(anItem)
                         End If
                     End If

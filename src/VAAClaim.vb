@@ -138,7 +138,8 @@ Public Class VAAClaim
                             anItem._ScheduledFeeMBS = anItem.chargeAmount
                             anItem._InvoiceGUID = Me.invoice.GLGUID
                             anItem._InvoiceItem = it
-                            anItem._ItemIndex = index + 1
+                            index += 1
+                            anItem._ItemIndex = index
                             .Add(anItem)
                         End If
                     End If

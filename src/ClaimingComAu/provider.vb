@@ -33,7 +33,7 @@ Namespace ClaimingComAu
                 Dim JsonRequestProviderAdd As String = JsonConvert.SerializeObject(Me, Formatting.Indented, New JsonSerializerSettings() With {
                                                                                         .NullValueHandling = NullValueHandling.Ignore})
 
-                Return POST(WebMethods.BaseURL & "provider/add?auth_group=" & pd.MedicareAuthGroup.AuthGroupId, JsonRequestProviderAdd, pd.MedicareAuthGroup.AuthGroupId)
+                Return Main.POST(WebMethods.BaseURL & "provider/add?auth_group=" & pd.MedicareAuthGroup.AuthGroupId, JsonRequestProviderAdd, pd.MedicareAuthGroup.AuthGroupId)
 
             Catch ex As Exception
                 Return String.Format("ERROR: Add Provider Error{0}{1}", vbNewLine, ex.Message)
@@ -61,7 +61,7 @@ Namespace ClaimingComAu
                 Dim JsonRequestProvider As String = JsonConvert.SerializeObject(Me, Formatting.Indented, New JsonSerializerSettings() With {
                                                                                        .NullValueHandling = NullValueHandling.Ignore})
 
-                Return POST(WebMethods.BaseURL & "provider/update?auth_group=" & pd.MedicareAuthGroup.AuthGroupId, JsonRequestProvider, pd.MedicareAuthGroup.AuthGroupId)
+                Return Main.POST(WebMethods.BaseURL & "provider/update?auth_group=" & pd.MedicareAuthGroup.AuthGroupId, JsonRequestProvider, pd.MedicareAuthGroup.AuthGroupId)
 
             Catch ex As Exception
                 Return String.Format("ERROR: Add Provider Error{0}{1}", vbNewLine, ex.Message)

@@ -1,0 +1,77 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports DevExpress.Xpo
+Imports myPractice.Data
+
+''' <summary>
+''' Plays the user at the screen: acts on each ClaimDetails form that opens (once), records the
+''' text of each message box and answers it from a queue (OK when the queue is empty).
+''' </summary>
+Public Class DialogDriver
+    Implements IDisposable
+    Public ReadOnly Messages As New List(Of String)
+    Public ReadOnly Forms As New List(Of ClaimDetails)
+    Private ReadOnly _answers As Queue(Of DialogResult)
+    Private ReadOnly _onForm As Action(Of ClaimDetails)
+    Private WithEvents _timer As New Timer With {.Interval = 50}
+
+    Public Sub New(onForm As Action(Of ClaimDetails), ParamArray answers As DialogResult())
+        _onForm = onForm
+        _answers = New Queue(Of DialogResult)(answers)
+        _timer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Types CONFIRM and presses OK; a form left open after the messages are answered is cancelled.
+    ''' </summary>
+    Public Shared Sub Confirm(form As ClaimDetails)
+        form.ConfirmTextBox.Text = "CONFIRM"
+        form.btnOK.PerformClick()
+    End Sub
+
+    Private Sub Tick(sender As Object, e As EventArgs) Handles _timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = If(_answers.Count > 0, _answers.Dequeue(), DialogResult.OK)
+            ElseIf TypeOf f Is ClaimDetails AndAlso Not Forms.Contains(f) Then
+                Dim form = DirectCast(f, ClaimDetails)
+                Forms.Add(form)
+                form.BeginInvoke(Sub()
+                                     _onForm(form)
+                                     If form.Visible AndAlso form.DialogResult = DialogResult.None Then form.btnCancel.PerformClick()
+                                 End Sub)
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Dispose()
+    End Sub
+End Class
+
+''' <summary>
+''' A fresh practice and settings for each test: the claiming API stand-in that tests/run.sh
+''' started (CLAIMING_API_HOST) and the test certificate it added (CLAIMING_CERT_THUMBPRINT).
+''' </summary>
+Public MustInherit Class PracticeTest
+    Protected ReadOnly Practice As Example.Practice
+
+    Protected Sub New()
+        Example.Program.PutSettings(Environment.GetEnvironmentVariable("CLAIMING_API_HOST"), "Certificates", Environment.GetEnvironmentVariable("CLAIMING_CERT_THUMBPRINT"))
+        Practice = New Example.Practice
+    End Sub
+
+    ''' <summary>
+    ''' Runs Main.ProcessClaim for the pay method while the driver plays the user.
+    ''' </summary>
+    Protected Function Claim(payMethod As PayMethod, driver As DialogDriver, ByRef message As String) As Integer
+        Using driver
+            Return PelvaRio.Main.ProcessClaim(Practice.Payments(payMethod), message)
+        End Using
+    End Function
+
+    Protected Shared Function HistoryRows() As XPCollection(Of MedicareClaimHistory)
+        Return New XPCollection(Of MedicareClaimHistory)(New UnitOfWork)
+    End Function
+End Class

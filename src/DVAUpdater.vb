@@ -35,8 +35,8 @@ Public Class DVAUpdater
 
         ' File names are appended straight after this, so the trailing slash is needed.
         FTPSite = fTPSiteAddress & "/DVA/"
-        FTPUsername = fTPUsername
-        FTPPassword = fTPPassword
+        Me.FTPUsername = fTPUsername
+        Me.FTPPassword = fTPPassword
     End Sub
     ''' <summary>
     ''' Private so that callers must supply the FTP details.

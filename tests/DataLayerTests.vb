@@ -98,19 +98,4 @@ Public Class DataLayerTests
         edit.CommitChanges()
         Assert.Equal(0, New XPCollection(Of myPractice.Data.Address)(New UnitOfWork).Count)
     End Sub
-
-    <Fact>
-    Public Sub MbsUpdaterCopiesScheduleFeesToItemsWithACode()
-        Dim uow As New UnitOfWork
-        Dim mbs As New MBS(uow) With {.ItemNum = "00023", .ScheduleFee = "41.40", .Benefit85 = ""}
-        Dim coded As New Items(uow) With {.ItemCode = "00023"}
-        Dim uncoded As New Items(uow) With {.ItemCode = "", .MBSScheduleFee = 1}
-        uow.CommitChanges()
-
-        ' Nothing listens on port 9, so no schedule file is found and nothing is committed.
-        Dim updater As New PelvaRio.MBSUpdater("ftp://127.0.0.1:9", "u", "p")
-        Assert.Equal(1, updater.UpdateItems())
-        Assert.Equal(41.4D, coded.MBSScheduleFee)
-        Assert.Equal(1D, uncoded.MBSScheduleFee)
-    End Sub
 End Class

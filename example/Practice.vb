@@ -8,7 +8,7 @@ Imports myPractice.Data
 Public Class Practice
     Public Const PractitionerID As Integer = 1
     Public Const LocationID As Integer = 100
-    Public Const AuthGroupId As Integer = 1001
+    Public Const AuthGroupId As Integer = 101
     Public Const ProviderNumber As String = "2418291F"
     Public Shared ReadOnly MedicareFund As New Guid("11111111-1111-1111-1111-111111111111")
 
@@ -36,7 +36,7 @@ Public Class Practice
         MedicarePatient = New Client(Uow) With {.FirstName = "Alex", .LastName = "Sample", .DateOfBirth = #6/23/1962#, .Gender = "1", .MedicareNo = "2950552261", .MedicareReferenceNumber = 1}
         Dim claimant As New Client(Uow) With {.FirstName = "Sam", .LastName = "Sample", .DateOfBirth = #3/2/1960#, .MedicareNo = "2950552271", .MedicareReferenceNumber = 2, .ClientEntryTypeID = 7, .PatientClientGUID = MedicarePatient.ClientGUID}
         claimant.Addresses.Add(New Address(Uow) With {.AddressLine1 = "5 Elgin St", .AddressType = home, .Postcode = postcode})
-        DVAPatient = New Client(Uow) With {.FirstName = "Pat", .LastName = "Veteran", .DateOfBirth = #11/11/1948#, .Gender = "2", .DVANumber = "NX901234", .DVACardType = "G"}
+        DVAPatient = New Client(Uow) With {.FirstName = "Harold", .LastName = "Bennett", .DateOfBirth = #4/5/1931#, .Gender = "1", .DVANumber = "NX901533", .DVACardType = "G"}
 
         Payments(PayMethod.BulkBill) = Invoice(MedicarePatient, PayMethod.BulkBill, referral, {"10960"})
         Payments(PayMethod.Medicare) = Invoice(MedicarePatient, PayMethod.Medicare, referral, {"10960"})

@@ -69,7 +69,7 @@ Public Module ClaimingTest
         ' Ignoring nulls keeps unset claim fields out of the JSON instead of sending them as null.
         Dim x = JsonConvert.SerializeObject(bulkBilling, Formatting.Indented, New JsonSerializerSettings With {.NullValueHandling = NullValueHandling.Ignore})
         Console.WriteLine(x)
-        Dim result As ClaimingResults.ClaimResult = JsonConvert.DeserializeObject(Of ClaimingResults.ClaimResult)(POST("http://demo.claiming.com.au/claim?key=YOUR_API_KEY", x))
+        Dim result As ClaimingResults.ClaimResult = JsonConvert.DeserializeObject(Of ClaimingResults.ClaimResult)(POST(MPLicense.Config.GetRegistryValue("ClaimingTestHost", "http://demo.claiming.com.au/") & "claim?key=YOUR_API_KEY", x))
         Console.WriteLine(result.claimId)
         Console.WriteLine(result.message)
     End Sub

@@ -9,11 +9,13 @@ Imports MPLicense
 Public Class WebMethods
 
     ''' <summary>
-    ''' The API version comes from the ClaimingAPIVersion registry value and defaults to "v1". The
-    ''' result always ends with a slash, so callers append paths such as "whoami" or "oauth/token".
+    ''' The host comes from the ClaimingAPIHost registry value (default the claiming service's
+    ''' address; a test run points it at a stand-in on this machine). The API version comes from
+    ''' the ClaimingAPIVersion registry value and defaults to "v1". The result always ends
+    ''' with a slash, so callers append paths such as "whoami" or "oauth/token".
     ''' </summary>
     Public Shared Function BaseURL() As String
-        Return "https://api.claiming.com.au/" & MPLicense.Config.GetRegistryValue("ClaimingAPIVersion", "v1") & "/"
+        Return MPLicense.Config.GetRegistryValue("ClaimingAPIHost", "https://api.claiming.com.au/") & MPLicense.Config.GetRegistryValue("ClaimingAPIVersion", "v1") & "/"
     End Function
 
 

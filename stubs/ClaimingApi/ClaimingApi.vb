@@ -40,6 +40,12 @@ Module Program
         Console.WriteLine($"claiming service stand-in listening on http://127.0.0.1:{CInt(args(0))}/v1/ (seed {seedPath})")
         Do
             Dim ctx = listener.GetContext()
+            ' Mono's listener has already answered 411 to a POST with neither Content-Length nor
+            ' chunked body (e.g. curl -X POST without -d), yet still hands the request over.
+            If ctx.Request.HttpMethod = "POST" AndAlso ctx.Request.Headers("Content-Length") Is Nothing AndAlso ctx.Request.Headers("Transfer-Encoding") Is Nothing Then
+                Console.WriteLine($"POST {ctx.Request.Url.PathAndQuery} -> 411 (no Content-Length)")
+                Continue Do
+            End If
             Try
                 Dim reply As Reply
                 Try

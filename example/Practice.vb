@@ -16,16 +16,17 @@ Public Class Practice
     Public ReadOnly Provider As ProviderDetails
     Public ReadOnly MedicarePatient As Client
     Public ReadOnly DVAPatient As Client
+    Public ReadOnly Carlton As Postcode
     Public ReadOnly Payments As New Dictionary(Of PayMethod, PaymentDetails)
 
     Public Sub New()
         XpoDefault.DataLayer = New InMemoryDataLayer
         Uow = New UnitOfWork(XpoDefault.DataLayer)
         Dim home As New AddressType(Uow) With {.AddressType_ = "Home"}
-        Dim postcode As New Postcode(Uow) With {.Suburb = "Carlton", .Postcode_ = "3053", .StateText = "VIC"}
+        Carlton = New Postcode(Uow) With {.Suburb = "Carlton", .Postcode_ = "3053", .StateText = "VIC"}
         Dim unused As New Postcode(Uow) With {.Suburb = "Fitzroy", .Postcode_ = "3065", .StateText = "VIC"}
         Dim user As New Users(Uow) With {.UserID = PractitionerID, .UserFirstName = "Jo", .UserLastName = "Physio", .UseBusinessMedicareCertificate = True}
-        Dim location As New Locations(Uow) With {.LocationID = LocationID, .Location = "Carlton Rooms", .LocationTypeCode = "H", .LocationAddressLine1 = "1 Lygon St", .Postcode = postcode}
+        Dim location As New Locations(Uow) With {.LocationID = LocationID, .Location = "Carlton Rooms", .LocationTypeCode = "H", .LocationAddressLine1 = "1 Lygon St", .Postcode = Carlton}
         Provider = New ProviderDetails(Uow) With {.User = user, .Location = location, .Active = True, .HealthFundGUID = MedicareFund, .ProviderNumber = ProviderNumber,
             .MedicareAuthGroup = New MedicareAuthGroup(Uow) With {.AuthGroupId = AuthGroupId}}
         Dim referral As New Referral(Uow) With {.ReferralDate = Today.AddMonths(-1), .Referrers = New Referrers(Uow) With {.ReferrerProviderID = "2447781L"}}
@@ -35,7 +36,7 @@ Public Class Practice
 
         MedicarePatient = New Client(Uow) With {.FirstName = "Alex", .LastName = "Sample", .DateOfBirth = #6/23/1962#, .Gender = "1", .MedicareNo = "2950552261", .MedicareReferenceNumber = 1}
         Dim claimant As New Client(Uow) With {.FirstName = "Sam", .LastName = "Sample", .DateOfBirth = #3/2/1960#, .MedicareNo = "2950552271", .MedicareReferenceNumber = 2, .ClientEntryTypeID = 7, .PatientClientGUID = MedicarePatient.ClientGUID}
-        claimant.Addresses.Add(New Address(Uow) With {.AddressLine1 = "5 Elgin St", .AddressType = home, .Postcode = postcode})
+        claimant.Addresses.Add(New Address(Uow) With {.AddressLine1 = "5 Elgin St", .AddressType = home, .Postcode = Carlton})
         DVAPatient = New Client(Uow) With {.FirstName = "Harold", .LastName = "Bennett", .DateOfBirth = #4/5/1931#, .Gender = "1", .DVANumber = "NX901533", .DVACardType = "G"}
 
         Payments(PayMethod.BulkBill) = Invoice(MedicarePatient, PayMethod.BulkBill, referral, {"10960"})
@@ -52,7 +53,7 @@ Public Class Practice
         Dim gl As New GeneralLedger(Uow) With {.Client = patient, .GLLocationID = LocationID, .GLPractitionerID = PractitionerID}
         For Each code In codes
             Dim appointment As New Appointments(Uow) With {.AppointmentDate = Today.AddDays(-Payments.Count - 1), .AppointmentStartTime = Today.AddDays(-Payments.Count - 1).AddHours(9), .AppointmentReferralGUID = referral}
-            gl.InvoicesItems.Add(New InvoicesItems(Uow) With {.InvoiceItemCode = code, .InvoiceItemDescription = code, .ItemNettPrice = 66.45D, .ItemQuantity = 1, .Appointment = appointment})
+            gl.InvoicesItems.Add(New InvoicesItems(Uow) With {.InvoiceItemCode = code, .InvoiceItemDescription = code, .ItemNettPrice = If(code = "KM", 11.76D, 66.45D), .ItemQuantity = If(code = "KM", 12, 1), .Appointment = appointment})
         Next
         Return New PaymentDetails(Uow) With {.Invoice = gl, .GLRecord = gl, .PayMethodName = payMethod}
     End Function

@@ -25,7 +25,7 @@ trap '[ -n "$api_pid" ] && kill $api_pid 2>/dev/null; rm -rf "$work"' EXIT
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 out="$work/xunit.out"
 status=0
-xvfb-run -a mono "$runner" tests/bin/Debug/net48/PelvaRio.Tests.dll -noshadow | tee "$out" || status=$?
+xvfb-run -a mono "$runner" tests/bin/Debug/net48/PelvaRio.Tests.dll -noshadow ${XUNIT_ARGS:-} | tee "$out" || status=$?
 total=$(grep -oP 'Total: \K[0-9]+' "$out" | tail -1)
 failed=$(( $(grep -oP 'Failed: \K[0-9]+' "$out" | tail -1) + $(grep -oP 'Errors: \K[0-9]+' "$out" | tail -1) ))
 echo "$(( ${total:-0} - failed )) passed, $failed failed"

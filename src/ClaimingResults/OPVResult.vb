@@ -10,9 +10,11 @@ Namespace ClaimingResults
         End Sub
 
         ''' <summary>
-        ''' Builds the status part for the card type ("Medicare" or "DVA").
+        ''' Builds the status part for the card type ("Medicare" or "DVA") and an empty patient, for
+        ''' replies that carry no patient.
         ''' </summary>
         Public Sub New(cardType As String)
+            patient = New patient
             If cardType = "Medicare" Then status.medicare = New OPVCardStatus
             If cardType = "DVA" Then status.dva = New OPVCardStatus
         End Sub

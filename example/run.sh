@@ -7,7 +7,6 @@ cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 port=${CLAIMING_API_PORT:-8650}
 dotnet build example/Example.vbproj -nologo -v q >/dev/null
-dotnet build stubs/ClaimingApi/ClaimingApi.vbproj -nologo -v q >/dev/null
 cert="${XDG_CONFIG_HOME:-$HOME/.config}/pelvario-test-cert.pem"
 if [ ! -f "$cert" ]; then
   mkdir -p "$(dirname "$cert")"
@@ -17,8 +16,6 @@ if [ ! -f "$cert" ]; then
 fi
 export CLAIMING_CERT_THUMBPRINT=${CLAIMING_CERT_THUMBPRINT:-$(openssl x509 -in "$cert" -noout -fingerprint -sha1 | cut -d= -f2 | tr -d :)}
 export CLAIMING_API_HOST="http://127.0.0.1:$port/"
-mono stubs/ClaimingApi/bin/Debug/net48/ClaimingApi.exe "$port" > /tmp/claiming-api.log 2>&1 &
-api=$!
+api=$(bash stubs/ClaimingApi/start.sh "$port")
 trap 'kill $api 2>/dev/null' EXIT
-sleep 1
 mono example/bin/Debug/net48/Example.exe "$@"

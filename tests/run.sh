@@ -7,7 +7,6 @@ cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 export MONO_REGISTRY_PATH="${MONO_REGISTRY_PATH:-$(mktemp -d)}"
 dotnet build tests/PelvaRio.Tests.vbproj -nologo -v q
-dotnet build stubs/ClaimingApi/ClaimingApi.vbproj -nologo -v q 2>/dev/null || true
 work=$(mktemp -d)
 export XDG_CONFIG_HOME="$work/config"
 openssl req -x509 -newkey rsa:2048 -nodes -keyout "$work/key.pem" -out "$work/cert.pem" -days 30 -subj "/CN=PelvaRio test practice" 2>/dev/null
@@ -16,12 +15,8 @@ certmgr -add -c My "$work/cert.cer" >/dev/null
 export CLAIMING_CERT_THUMBPRINT=$(openssl x509 -in "$work/cert.pem" -noout -fingerprint -sha1 | cut -d= -f2 | tr -d :)
 port=$(/usr/bin/python3 -c 'import socket; s=socket.socket(); s.bind(("127.0.0.1", 0)); print(s.getsockname()[1])')
 export CLAIMING_API_HOST="http://127.0.0.1:$port/"
-api_pid=""
-if [ -f stubs/ClaimingApi/bin/Debug/net48/ClaimingApi.exe ]; then
-  mono stubs/ClaimingApi/bin/Debug/net48/ClaimingApi.exe "$port" > "$work/api.log" 2>&1 &
-  api_pid=$!
-fi
-trap '[ -n "$api_pid" ] && kill $api_pid 2>/dev/null; rm -rf "$work"' EXIT
+api_pid=$(bash stubs/ClaimingApi/start.sh "$port")
+trap 'kill $api_pid 2>/dev/null; rm -rf "$work"' EXIT
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 out="$work/xunit.out"
 status=0

@@ -33,6 +33,7 @@ Public Class Practice
         Dim consult As New MBS(Uow) With {.ItemNum = "10960", .Description = "Physiotherapy health service", .ScheduleFee = "66.45", .Benefit75 = "49.85", .Benefit85 = "56.50"}
         Dim dvaConsult As New DVAAlliedHealthItems(Uow) With {.ItemNum = "F0001", .Fee = 70D, .ItemDescription = "Physiotherapy consultation"}
         Dim dvaTravel As New DVAAlliedHealthItems(Uow) With {.ItemNum = "KM", .Fee = 0.98D, .ItemDescription = "Travel per km"}
+        Dim products = {New Items(Uow) With {.ItemCode = "10960"}, New Items(Uow) With {.ItemCode = "F0001"}}
 
         MedicarePatient = New Client(Uow) With {.FirstName = "Alex", .LastName = "Sample", .DateOfBirth = #6/23/1962#, .Gender = "1", .MedicareNo = "2950552261", .MedicareReferenceNumber = 1}
         Dim claimant As New Client(Uow) With {.FirstName = "Sam", .LastName = "Sample", .DateOfBirth = #3/2/1960#, .MedicareNo = "2950552271", .MedicareReferenceNumber = 2, .ClientEntryTypeID = 7, .PatientClientGUID = MedicarePatient.ClientGUID}

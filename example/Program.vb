@@ -50,7 +50,7 @@ Public Module Program
         Dim result As String = ""
         Select Case job
             Case "bulkbill", "medicare", "dva", "vaa"
-                Dim payMethod = [Enum].Parse(GetType(PayMethod), If(job = "bulkbill", "BulkBill", job.ToUpper.Replace("MEDICARE", "Medicare")))
+                Dim payMethod = [Enum].Parse(GetType(PayMethod), job, True)
                 Dim code = PelvaRio.Main.ProcessClaim(_practice.Payments(payMethod), result)
                 Dim history As New XPCollection(Of MedicareClaimHistory)(New UnitOfWork)
                 If history.Count > 0 Then _lastHistory = history(history.Count - 1)

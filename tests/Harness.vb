@@ -58,8 +58,12 @@ Public MustInherit Class PracticeTest
     Protected ReadOnly Practice As Example.Practice
 
     Protected Sub New()
-        Example.Program.PutSettings(Environment.GetEnvironmentVariable("CLAIMING_API_HOST"), "Certificates", Environment.GetEnvironmentVariable("CLAIMING_CERT_THUMBPRINT"))
+        Settings("Certificates", Environment.GetEnvironmentVariable("CLAIMING_CERT_THUMBPRINT"))
         Practice = New Example.Practice
+    End Sub
+
+    Protected Shared Sub Settings(accessMethod As String, thumbprint As String)
+        Example.Program.PutSettings(Environment.GetEnvironmentVariable("CLAIMING_API_HOST"), accessMethod, thumbprint)
     End Sub
 
     ''' <summary>

@@ -72,7 +72,7 @@ Public Class WebTests
     <Fact>
     Public Sub CertificateComesFromSettingsOrThePractitionerAndMustBeInTheStore()
         Assert.True(PelvaRio.Main.MedicareCertificateFound)
-        Example.Program.PutSettings(Environment.GetEnvironmentVariable("CLAIMING_API_HOST"), "Certificates", "00FF")
+        Settings("Certificates", "00FF")
         Dim missing = Assert.Throws(Of CertificateNotFoundError)(Function() PelvaRio.Main.AuthGroupReport())
         Assert.Equal("Medicare Claiming Certificate not found in the Certificate Store", missing.Message)
         Dim user = Practice.Provider.User
@@ -85,13 +85,13 @@ Public Class WebTests
         Finally
             PelvaRio.Main.UserID = -1
         End Try
-        Example.Program.PutSettings(Environment.GetEnvironmentVariable("CLAIMING_API_HOST"), "Certificates", "")
+        Settings("Certificates", "")
         Assert.False(PelvaRio.Main.MedicareCertificateFound)
     End Sub
 
     <Fact>
     Public Sub TokenModeStopsAtTheLicenceAndOnlyIssuedTokensAreAccepted()
-        Example.Program.PutSettings(Environment.GetEnvironmentVariable("CLAIMING_API_HOST"), "OAuth", "")
+        Settings("OAuth", "")
         Assert.ThrowsAny(Of Exception)(Function() PelvaRio.Main.AuthGroupReport())
         Dim token = WebMethods.GetAccessToken("harbour-claims", "s3cret-harbour-101")
         Assert.InRange(token.expiry, Now.AddMinutes(59), Now.AddMinutes(61))

@@ -64,6 +64,7 @@ Public Class ClaimFlowTests
         Dim message = ""
         Assert.Equal(-1, Claim(PayMethod.Medicare, driver, message))
         Assert.Contains("Client Verification returned error 4004", Assert.Single(driver.Messages))
+        Assert.Equal(1, driver.LeftOpen)
     End Sub
 
     <Theory>

@@ -3,7 +3,7 @@ Imports myPractice.Data
 
 ''' <summary>
 ''' The confirm dialog's rules, each through the form's own OK on a prepared claim. A rule that
-''' stops OK leaves the form open; the driver then cancels it.
+''' stops OK must leave the form open; the driver then cancels it.
 ''' </summary>
 Public Class DialogRuleTests
     Inherits PracticeTest
@@ -17,6 +17,7 @@ Public Class DialogRuleTests
         Assert.Equal(-1, Claim(payMethod, driver, message))
         Assert.Equal("Processing Cancelled", message)
         Assert.Equal(0, HistoryRows().Count)
+        Assert.Equal(1, driver.LeftOpen)
         Return driver.Messages
     End Function
 
@@ -39,6 +40,22 @@ Public Class DialogRuleTests
     <InlineData("Smith- Jones")>
     Public Sub NameRuleStopsOK(familyName As String)
         Assert.Empty(Refused(PayMethod.BulkBill, Sub(f) f.PatientNameFamily.EditValue = familyName))
+    End Sub
+
+    <Fact>
+    Public Sub RefusedFieldCorrectedInTheSameDialogIsLodged()
+        Dim message = ""
+        Dim driver As New DialogDriver(Sub(f)
+                                           f.PatientNameFamily.EditValue = "Sample (Jr)"
+                                           DialogDriver.Confirm(f)
+                                       End Sub)
+        driver.Steps.Enqueue(Sub(f)
+                                 f.PatientNameFamily.EditValue = "Sample-Jones"
+                                 f.btnOK.PerformClick()
+                             End Sub)
+        Assert.Equal(0, Claim(PayMethod.BulkBill, driver, message))
+        Assert.Equal(1, driver.LeftOpen)
+        Assert.Contains("ClaimID: " & Assert.Single(HistoryRows()).ClaimID & Environment.NewLine, message)
     End Sub
 
     <Theory>

@@ -4,25 +4,29 @@ Imports DevExpress.Xpo
 Imports myPractice.Data
 
 ''' <summary>
-''' Plays the user at the screen: acts on each ClaimDetails form that opens (once), records the
-''' text of each message box and answers it from a queue (OK when the queue is empty).
+''' Plays the user at the screen: on each ClaimDetails form that opens, takes the steps in turn, one
+''' at a time while the form stays open, and cancels it when none are left; records the text of each
+''' message box and answers it from a queue (OK when the queue is empty).
 ''' </summary>
 Public Class DialogDriver
     Implements IDisposable
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Forms As New List(Of ClaimDetails)
+    Public ReadOnly Steps As New Queue(Of Action(Of ClaimDetails))
+    ''' <summary>How often a form was still open, on a later tick, after a step.</summary>
+    Public LeftOpen As Integer
     Private ReadOnly _answers As Queue(Of DialogResult)
-    Private ReadOnly _onForm As Action(Of ClaimDetails)
+    Private ReadOnly _stepped As New List(Of ClaimDetails)
     Private WithEvents _timer As New Timer With {.Interval = 50}
 
     Public Sub New(onForm As Action(Of ClaimDetails), ParamArray answers As DialogResult())
-        _onForm = onForm
+        Steps.Enqueue(onForm)
         _answers = New Queue(Of DialogResult)(answers)
         _timer.Start()
     End Sub
 
     ''' <summary>
-    ''' Types CONFIRM and presses OK; a form left open after the messages are answered is cancelled.
+    ''' Types CONFIRM and presses OK.
     ''' </summary>
     Public Shared Sub Confirm(form As ClaimDetails)
         form.ConfirmTextBox.Text = "CONFIRM"
@@ -34,12 +38,13 @@ Public Class DialogDriver
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = If(_answers.Count > 0, _answers.Dequeue(), DialogResult.OK)
-            ElseIf TypeOf f Is ClaimDetails AndAlso Not Forms.Contains(f) Then
+            ElseIf TypeOf f Is ClaimDetails AndAlso (_stepped.Remove(f) OrElse Not Forms.Contains(f)) Then
                 Dim form = DirectCast(f, ClaimDetails)
-                Forms.Add(form)
+                If Forms.Contains(form) Then LeftOpen += 1 Else Forms.Add(form)
+                Dim [step] = If(Steps.Count > 0, Steps.Dequeue(), Sub(c As ClaimDetails) c.btnCancel.PerformClick())
                 form.BeginInvoke(Sub()
-                                     _onForm(form)
-                                     If form.Visible AndAlso form.DialogResult = DialogResult.None Then form.btnCancel.PerformClick()
+                                     [step](form)
+                                     _stepped.Add(form)
                                  End Sub)
             End If
         Next

@@ -22,6 +22,8 @@ out="$work/xunit.out"
 status=0
 xvfb-run -a mono "$runner" tests/bin/Debug/net48/PelvaRio.Tests.dll -noshadow ${XUNIT_ARGS:-} | tee "$out" || status=$?
 total=$(grep -oP 'Total: \K[0-9]+' "$out" | tail -1)
-failed=$(( $(grep -oP 'Failed: \K[0-9]+' "$out" | tail -1) + $(grep -oP 'Errors: \K[0-9]+' "$out" | tail -1) ))
+fails=$(grep -oP 'Failed: \K[0-9]+' "$out" | tail -1 || true)
+errors=$(grep -oP 'Errors: \K[0-9]+' "$out" | tail -1 || true)
+failed=$(( ${fails:-0} + ${errors:-0} ))
 echo "$(( ${total:-0} - failed )) passed, $failed failed"
 exit $status

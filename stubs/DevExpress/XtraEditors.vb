@@ -1131,6 +1131,21 @@ Namespace DevExpress.XtraEditors
 
         ''' <summary>Kept as given.</summary>
         Public Property StyleController As Object
+
+        ''' <summary>
+        ''' The Click handlers have the last word on the form's DialogResult, as on .NET. Mono closes a
+        ''' modal form as soon as the button's DialogResult is given to it, even when a handler then sets
+        ''' None, so the button's own is held back while they run; they set the form's themselves.
+        ''' </summary>
+        Protected Overrides Sub OnClick(e As EventArgs)
+            Dim result = DialogResult
+            DialogResult = DialogResult.None
+            Try
+                MyBase.OnClick(e)
+            Finally
+                DialogResult = result
+            End Try
+        End Sub
     End Class
 
     ''' <summary>Message box; shows a System.Windows.Forms.MessageBox and returns the answer.</summary>

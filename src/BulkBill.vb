@@ -163,9 +163,9 @@ Public Class BulkBillClaim
             .DefaultValueHandling = DefaultValueHandling.Ignore})
             Dim result As String = Main.POST($"{WebMethods.BaseURL()}claim?auth_group={_authgroup}", jsonString, _authgroup)
             Dim ClaimError As WebError = Nothing
-            ' Any response body containing both substrings is read as a WebError, whatever else it
-            ' holds. Otherwise it is read as a ClaimResult.
-            If result.Contains("error") AndAlso result.Contains("code") Then
+            ' Any response body containing both keys "error" and "code" is read as a WebError,
+            ' whatever else it holds. Otherwise it is read as a ClaimResult.
+            If result.Contains("""error""") AndAlso result.Contains("""code""") Then
                 ClaimError = JsonConvert.DeserializeObject(Of WebError)(result)
             Else
                 _claimResult = JsonConvert.DeserializeObject(Of ClaimingResults.ClaimResult)(result)

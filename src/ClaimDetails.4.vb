@@ -194,7 +194,7 @@ Partial Public Class ClaimDetails
 
     Private Sub FlagsServiceType_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FlagsServiceType.EditValueChanged
         ' This matches the first character that ProcessFlags sends as serviceType.
-        If FlagsServiceType.EditValue.ToString().StartsWith("F") Then
+        If Convert.ToString(FlagsServiceType.EditValue).StartsWith("F") Then
             lcgPatientDvaAdl.Enabled = True
         Else
             lcgPatientDvaAdl.Enabled = False
@@ -251,6 +251,8 @@ Partial Public Class ClaimDetails
     Private Sub cboClaimant_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboClaimant.SelectedIndexChanged
         Dim selected As ClaimantDisplay
         selected = cboClaimant.EditValue
+        ' Unticking Claimant empties the list and the value; chkClaimant clears the fields then.
+        If IsNothing(selected) Then Return
         If selected.ClientGuid = System.Guid.Empty Then
             ' Clear any displayed claimant fields
             ClaimantNameFamily.EditValue = ""

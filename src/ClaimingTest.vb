@@ -41,6 +41,8 @@ Public Module ClaimingTest
                 Return responseFromServer
             End Using
         Catch ex As WebException
+            ' With no response at all, such as a connection failure, the exception goes on.
+            If ex.Response Is Nothing Then Throw
             Using dataStream As IO.Stream = ex.Response.GetResponseStream()
 
                 Dim reader As New IO.StreamReader(dataStream)

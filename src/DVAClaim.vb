@@ -168,9 +168,10 @@ Public Class DVAClaim
 
             Dim jsonResponse As String = Main.POST($"{WebMethods.BaseURL}claim?auth_group={_authgroup}", json, _authgroup)
             Dim webError As WebError = Nothing
-            ' The response is classified by text alone. A body holding both "error" and "code" is
-            ' read as a WebError, and _claimResult keeps its earlier value.
-            If jsonResponse.Contains("error") AndAlso jsonResponse.Contains("code") Then
+            ' The response is classified by text alone. A body holding both the keys "error" and
+            ' "code" is read as a WebError, and _claimResult keeps its earlier value. A claim reply's
+            ' "errors" list is not taken for the "error" key.
+            If jsonResponse.Contains("""error""") AndAlso jsonResponse.Contains("""code""") Then
                 webError = Newtonsoft.Json.JsonConvert.DeserializeObject(Of WebError)(jsonResponse)
 
             Else

@@ -44,8 +44,7 @@ Public Class DVAUpdater
     Private Sub New()
     End Sub
     ''' <summary>
-    ''' The result is _returnCode. If GetDVAFile fails in its outer catch, it is left at whatever
-    ''' value it already held.
+    ''' The result is _returnCode, which each failing step of GetDVAFile sets.
     ''' </summary>
     Public Function Process() As ImportResult Implements IUpdater.Process
         If GetDVAFile() Then
@@ -127,23 +126,23 @@ Public Class DVAUpdater
                 Return False
             End Try
 
-        Catch
-            ' Failures here, such as reading the registry value, return False with no result code
-            ' or message set.
+        Catch ex As Exception
+            ' Failures here, such as reading the registry value.
+            _errorMessage = ex.Message
+            _returnCode = ImportResult.ErrorDownloadingFile
             Return False
         End Try
     End Function
     Private Sub ImportDVA()
 
-        ' The old rows are deleted and committed before the new file is read. If reading fails
-        ' after that, the table stays empty.
+        ' The old rows are deleted in the unit of work and committed with the new ones. If reading
+        ' fails, the changes are dropped and the old rows stay.
         Try
             RaiseEvent ProgressUpdated("Clear DVA data table ...")
 
             'clear data table in preparation for insert of new data
             Dim colDVA As XPCollection(Of DVAAlliedHealthItems) = New XPCollection(Of DVAAlliedHealthItems)(Uow)
             Uow.Delete(colDVA)
-            Uow.CommitChanges()
 
             RaiseEvent ProgressUpdated("Importing new records ...")
             Dim dvaDs As DataSet = New DataSet("DVA")
@@ -195,6 +194,7 @@ Public Class DVAUpdater
 
             _returnCode = ImportResult.CompletedSuccessfully
         Catch ex As Exception
+            Uow.DropChanges()
             _errorMessage = ex.Message
             _returnCode = ImportResult.ErrorWhenLoadingNewFile
         End Try
@@ -209,18 +209,18 @@ Public Class DVAUpdater
     End Property
     ''' <summary>
     ''' Only items with a non-empty code are looked up, by key, in the DVA table. The DVAFee changes
-    ''' are saved by the commit below, which runs only when a matching history row exists.
+    ''' are saved by the commit below, with the matching history row when there is one.
     ''' </summary>
     Public Function UpdateItems() As Integer Implements IUpdater.UpdateItems
         RaiseEvent ProgressUpdated("Updating Products & Services ...")
 
         Dim itemsCollection As XPCollection(Of Items) = New XPCollection(Of Items)(Uow,
                                                 (New BinaryOperator(Items.Fields.ItemCode, "", BinaryOperatorType.NotEqual)))
+        ProductsUpdated = 0
         'loop
         For Each i As Items In itemsCollection
             Dim dva As DVAAlliedHealthItems = Uow.GetObjectByKey(Of DVAAlliedHealthItems)(i.ItemCode)
             If Not IsNothing(dva) Then
-                ' Not reset in this method, so repeated calls add to the earlier count.
                 ProductsUpdated += 1
                 i.DVAFee = dva.Fee
             End If
@@ -235,9 +235,9 @@ Public Class DVAUpdater
             If Not IsNothing(row) AndAlso row.Count > 0 Then
                 row(0).ItemsUpdated = Now
                 row(0).UpdatedByUser = MPLicense.Config.GetUserID
-                Uow.CommitChanges()
             End If
         End If
+        Uow.CommitChanges()
 
         Return ProductsUpdated
     End Function
@@ -287,7 +287,8 @@ Public Class DVAUpdater
         Dim latestDVA = LatestFile
         If LatestFile <> "" Then
             Dim row As XPCollection(Of MBSImportHistory) = New XPCollection(Of MBSImportHistory)(historyUow,
-                                                (MBSImportHistory.Fields.FileDate = latestDVA))
+                                                (MBSImportHistory.Fields.FileDate = latestDVA) And
+                                                (MBSImportHistory.Fields.ImportType = "DVA"))
 
             If Not IsNothing(row) AndAlso row.Count > 0 Then
                 If row(0).ItemsUpdated.ToString = "" Then
@@ -304,9 +305,9 @@ Public Class DVAUpdater
 
 
     ''' <summary>
-    ''' Lists the FTP folder and takes the first six characters of the last name ending in "zip" as
-    ''' YYYYMM. For example, "202403.zip" gives "March 2024" in an English culture. Returns "" when
-    ''' none is found or the listing fails.
+    ''' Lists the FTP folder and takes the first six characters of the last name ending in "zip"
+    ''' that starts with six digits as YYYYMM. For example, "202403.zip" gives "March 2024" in an
+    ''' English culture. Returns "" when none is found or the listing fails.
     ''' </summary>
     Public Function CheckFileToImport() As String Implements IUpdater.CheckFileToImport
 
@@ -322,7 +323,7 @@ Public Class DVAUpdater
             sr = New IO.StreamReader(ftpListRequest.GetResponse.GetResponseStream())
             Dim line As String = sr.ReadLine()
             While line IsNot Nothing
-                If line.ToLower.EndsWith("zip") Then
+                If line.ToLower.EndsWith("zip") AndAlso IsNumeric(Left(line, 6)) Then
                     folder = Left(line, 6)
                 End If
                 line = sr.ReadLine()

@@ -14,8 +14,8 @@ Public Class MBSUpdater
     Private _localDocFolder As String
     Public _errorMessage As String
     Public Function Process() As ImportResult Implements IUpdater.Process
-        ' Delete and download failures only set _returnCode and the steps carry on. A later
-        ' failure replaces the code, and a successful extract still leads to the import.
+        ' Delete failures only set _returnCode and the steps carry on. A failed download stops
+        ' here, so an old zip is never extracted in its place.
         If GetMBSFile() Then ImportMBS()
         Return _returnCode
     End Function
@@ -53,6 +53,7 @@ Public Class MBSUpdater
             Catch ex As Exception
                 _errorMessage = ex.Message
                 _returnCode = ImportResult.ErrorDownloadingFile
+                Return False
             End Try
             Try
                 RaiseEvent ProgressUpdated("Extract MBS file from zip ...")
@@ -64,8 +65,9 @@ Public Class MBSUpdater
             End Try
             Return False
         Catch ex As Exception
-            ' Reached when reading the folder setting or building the paths fails. No result code
-            ' or message is recorded here.
+            ' Reached when reading the folder setting or building the paths fails.
+            _errorMessage = ex.Message
+            _returnCode = ImportResult.ErrorDownloadingFile
             Return False
         End Try
     End Function
@@ -98,12 +100,11 @@ Public Class MBSUpdater
     End Sub
     Private Sub ImportMBS()
         Try
-            ' Existing rows are deleted and committed before the XML is read. Any later failure
-            ' leaves the table empty until a successful import.
+            ' Existing rows are deleted in the unit of work and committed with the new rows, so a
+            ' failure while reading the XML drops the changes and keeps the old rows.
             RaiseEvent ProgressUpdated("Clear MBS data table ...")
             Dim mbsCollection As New XPCollection(Of MBS)(Uow)
             Uow.Delete(mbsCollection)
-            Uow.CommitChanges()
             RaiseEvent ProgressUpdated("Importing new records ...")
             Dim mbsnew As New DataSet("MBS")
             mbsnew.ReadXml(_mbsXMLFile)
@@ -119,7 +120,7 @@ Public Class MBSUpdater
                     RaiseEvent ProgressUpdated($"Importing new records - {ImportedLines} Of {numberOfLines}")
                 End If
                 ' A value of 23 is stored as "00023". A value that is not numeric throws and ends
-                ' the whole import.
+                ' the whole import, leaving the previous rows.
                 newMBS.ItemNum = Format(CType(dr(0), Integer), "00000").ToString
                 newMBS.SubItemNum = dr(1).ToString
                 newMBS.ItemStartDate = dr(2).ToString
@@ -189,6 +190,7 @@ Public Class MBSUpdater
             Uow.CommitChanges()
             _returnCode = ImportResult.CompletedSuccessfully
         Catch ex As Exception
+            Uow.DropChanges()
             _errorMessage = ex.Message
             _returnCode = ImportResult.ErrorWhenLoadingNewFile
         End Try
@@ -202,10 +204,9 @@ Public Class MBSUpdater
             Dim MBS = Uow.GetObjectByKey(Of MBS)(Item.ItemCode)
             If Not IsNothing(MBS) Then
                 ProductsUpdated += 1
-                ' This throws on an empty or non-numeric fee. An empty Benefit85 is the only value
-                ' mapped to zero.
-                Item.MBSScheduleFee = CType(MBS.ScheduleFee, Decimal)
-                If MBS.Benefit85 = String.Empty Then
+                ' An empty or non-numeric fee or benefit is taken as zero.
+                Item.MBSScheduleFee = If(IsNumeric(MBS.ScheduleFee), CType(MBS.ScheduleFee, Decimal), 0)
+                If Not IsNumeric(MBS.Benefit85) Then
                     Item.MBSBenefit85 = 0
                 Else
                     Item.MBSBenefit85 = CType(MBS.Benefit85, Decimal)
@@ -213,16 +214,14 @@ Public Class MBSUpdater
             End If
         Next
         If LatestFile <> "" Then
-            ' The match is on FileDate alone, without ImportType.
-            Dim Importfiles As New XPCollection(Of MBSImportHistory)(Uow, (MBSImportHistory.Fields.FileDate = LatestFile))
+            Dim Importfiles As New XPCollection(Of MBSImportHistory)(Uow, (MBSImportHistory.Fields.FileDate = LatestFile) And (MBSImportHistory.Fields.ImportType = "MBS"))
             If Importfiles IsNot Nothing AndAlso Importfiles.Count > 0 Then
                 Importfiles(0).ItemsUpdated = Now
                 Importfiles(0).UpdatedByUser = MPLicense.Config.GetUserID
-                ' This commit also saves the item changes above. It runs only when a history
-                ' record for LatestFile exists.
-                Uow.CommitChanges()
             End If
         End If
+        ' This commit saves the item changes above, and the history record when there is one.
+        Uow.CommitChanges()
         Return ProductsUpdated
     End Function
     Public Property ProductsUpdated As Integer Implements IUpdater.ProductsUpdated
@@ -264,7 +263,7 @@ Public Class MBSUpdater
         Dim strReturn As String = ""
         If LatestFile <> "" Then
             ' A separate unit of work is used, so this check does not load records into Uow.
-            Dim Importfiles As New XPCollection(Of MBSImportHistory)(New UnitOfWork(XpoDefault.DataLayer), (MBSImportHistory.Fields.FileDate = LatestFile))
+            Dim Importfiles As New XPCollection(Of MBSImportHistory)(New UnitOfWork(XpoDefault.DataLayer), (MBSImportHistory.Fields.FileDate = LatestFile) And (MBSImportHistory.Fields.ImportType = "MBS"))
             If Importfiles IsNot Nothing AndAlso Importfiles.Count > 0 Then
                 ' "July 2024" converts to 1 July 2024, so the reminder appears only once that
                 ' month has begun and the items have not yet been updated.
@@ -291,9 +290,9 @@ Public Class MBSUpdater
             Dim reader As StreamReader = New StreamReader(request.GetResponse.GetResponseStream)
             Dim i = reader.ReadLine()
             While Not i Is Nothing
-                ' Only the last zip name in the listing is kept, and only its first six
-                ' characters, read as a year and a month.
-                If i.ToLower.EndsWith("zip") Then tFileDate = Left(i, 6)
+                ' Only the last zip name in the listing that starts with six digits is kept, and
+                ' only those six characters, read as a year and a month.
+                If i.ToLower.EndsWith("zip") AndAlso IsNumeric(Left(i, 6)) Then tFileDate = Left(i, 6)
                 i = reader.ReadLine()
             End While
             reader.Close()

@@ -631,7 +631,7 @@ Public Class Main
 
         Dim responseString As String = prov.Update(pd)
 
-        If responseString.StartsWith("ERR") OrElse responseString.StartsWith("{""issues""") Then
+        If responseString.StartsWith("ERR") OrElse responseString.StartsWith("{""issues""") OrElse responseString.Contains("Unavailable") Then
             Return responseString
         Else
             Return "SUCCESS"
@@ -666,10 +666,19 @@ Public Class Main
         Else
             Dim medicareLicense As MedicareLicense = JsonConvert.DeserializeObject(Of MedicareLicense)(MedicareLicense.Decrypt(Utils.GetMedicareLicense()))
             If Not medicareLicense Is Nothing Then
+                Dim report As Reports.AuthGroupReportData = Nothing
                 For Each authGroupLicense As AuthGroupLicense In medicareLicense.authGroupLicenses
                     responseString = WebMethods.WebGET(url, AccessToken(authGroupLicense.id))
+                    ' Each token lists its own auth group, so the reports are joined into one.
+                    Dim groupReport = JsonConvert.DeserializeObject(Of Reports.AuthGroupReportData)(responseString)
+                    If IsNothing(report?.items) Then
+                        report = If(groupReport, report)
+                    ElseIf Not IsNothing(groupReport?.items) Then
+                        report.items.AddRange(groupReport.items)
+                        report.total += groupReport.total
+                    End If
                 Next
-
+                Return report
             End If
         End If
 

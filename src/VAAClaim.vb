@@ -116,12 +116,11 @@ Public Class VAAClaim
                                 ' charge.
                                 anItem.distance = Convert.ToInt32(it.ItemQuantity)
                                 ' A KM line listed before any non-KM line has no service date
-                                ' yet. All items are then scanned and the last non-KM item's
-                                ' appointment date is used, so each such item needs an
-                                ' appointment here.
+                                ' yet. All items are then scanned and the appointment date of
+                                ' the last non-KM line with its own appointment is used.
                                 If String.IsNullOrEmpty(_serviceDate) Then
                                     For Each tmp As InvoicesItems In Me.invoice.InvoicesItems
-                                        If Not tmp.InvoiceItemCode = "KM" Then
+                                        If Not tmp.InvoiceItemCode = "KM" AndAlso Not IsNothing(tmp.Appointment) Then
                                             _serviceDate = Format(tmp.Appointment.AppointmentDate, "yyyy-MM-dd")
                                             anItem.date = _serviceDate
                                         End If

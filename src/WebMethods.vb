@@ -39,12 +39,13 @@ Public Class WebMethods
 
         ' A non-success status raises WebException, and its body is returned as text, so callers
         ' see error JSON the same way as success. With no response at all, such as a connection
-        ' failure, ex.Response is Nothing and the call throws.
+        ' failure, the WebException goes on to the caller.
         Try
             Using webResponse As HttpWebResponse = request.GetResponse()
                 Return New StreamReader(webResponse.GetResponseStream).ReadToEnd
             End Using
         Catch ex As Net.WebException
+            If ex.Response Is Nothing Then Throw
             Using errorResp As Stream = ex.Response.GetResponseStream
                 Return New StreamReader(errorResp).ReadToEnd
             End Using
@@ -84,6 +85,7 @@ Public Class WebMethods
                 Return New StreamReader(webResponse.GetResponseStream).ReadToEnd
             End Using
         Catch ex As WebException
+            If ex.Response Is Nothing Then Throw
             Using errorResp As Stream = ex.Response.GetResponseStream
                 Return New StreamReader(errorResp).ReadToEnd
             End Using

@@ -75,6 +75,9 @@ Public Class ClaimFlowTests
         Assert.Equal(0, Confirmed(PayMethod.Medicare, message,
                                   Sub(f)
                                       f.chkClaimant.Checked = True
+                                      ' Unticking empties the list; ticking again lists the dependants afresh.
+                                      f.chkClaimant.Checked = False
+                                      f.chkClaimant.Checked = True
                                       f.cboClaimant.SelectedIndex = pick
                                       f.ClaimantNameFirst.EditValue = "Robin"
                                       f.ClaimantNameFamily.EditValue = "Sample"
@@ -91,6 +94,18 @@ Public Class ClaimFlowTests
         Assert.Equal("Robin", row.claimantFirstName)
         Assert.Equal("1961-02-01", row.claimantDateOfBirth)
         Assert.Equal("3053", row.claimantAddressPostcode.ToString)
+    End Sub
+
+    <Fact>
+    Public Sub VaaTravelListedFirstTakesTheDateOfTheVisit()
+        Dim payment = Practice.Invoice(Practice.DVAPatient, PayMethod.VAA, Nothing, {"KM", "F0001"})
+        payment.Invoice.InvoicesItems.Add(New InvoicesItems(Practice.Uow) With {.InvoiceItemDescription = "Home visit"})
+        Practice.Payments(PayMethod.VAA) = payment
+        Practice.Uow.CommitChanges()
+        Dim message = ""
+        Assert.True(Confirmed(PayMethod.VAA, message) = 0, message)
+        Dim visit = payment.Invoice.InvoicesItems.Single(Function(i) i.InvoiceItemCode = "F0001").Appointment.AppointmentDate.ToString("yyyy-MM-dd")
+        Assert.Equal({visit, visit}, HistoryRows().Select(Function(r) r.itemDate))
     End Sub
 
     <Fact>

@@ -73,6 +73,21 @@ Public Class DialogRuleTests
         Assert.Contains(expected, messages.Last())
     End Sub
 
+    <Fact>
+    Public Sub ServiceTypeFOpensTheAdlGroupAndAClearedOneClosesIt()
+        Dim adl As New List(Of Boolean)
+        Dim driver As New DialogDriver(Sub(f)
+                                           f.FlagsServiceType.EditValue = "F"
+                                           adl.Add(f.lcgPatientDvaAdl.Enabled)
+                                           f.FlagsServiceType.EditValue = Nothing
+                                           adl.Add(f.lcgPatientDvaAdl.Enabled)
+                                           DialogDriver.Confirm(f)
+                                       End Sub)
+        Dim message = ""
+        Assert.True(Claim(PayMethod.DVA, driver, message) = 0, message)
+        Assert.Equal({True, False}, adl)
+    End Sub
+
     <Theory>
     <InlineData(10, "Client is less than 15 years")>
     <InlineData(18, "Client is less than 21 years")>

@@ -43,7 +43,13 @@ Public Class DialogDriver
                 If Forms.Contains(form) Then LeftOpen += 1 Else Forms.Add(form)
                 Dim [step] = If(Steps.Count > 0, Steps.Dequeue(), Sub(c As ClaimDetails) c.btnCancel.PerformClick())
                 form.BeginInvoke(Sub()
-                                     [step](form)
+                                     Try
+                                         [step](form)
+                                     Catch ex As Exception
+                                         ' A step that throws closes the form, as the user would give up.
+                                         Messages.Add(ex.ToString)
+                                         form.Close()
+                                     End Try
                                      _stepped.Add(form)
                                  End Sub)
             End If

@@ -97,7 +97,7 @@ Public Class UpdaterTests
         Return {item.MBSScheduleFee, item.MBSBenefit85, item.DVAFee}
     End Function
 
-    Private Shared Function Walk(updater As IUpdater, kind As String) As List(Of String)
+    Private Shared Function Walk(updater As IUpdater, kind As String, updated As Integer) As List(Of String)
         Assert.Equal("January 2024", updater.CheckFileToImport())
         Assert.Equal("January 2024", updater.LatestFile)
         Assert.Contains("January 2024 is Available", updater.MessageForUpdate())
@@ -105,10 +105,10 @@ Public Class UpdaterTests
         Dim progress As New List(Of String)
         AddHandler updater.ProgressUpdated, AddressOf progress.Add
         Assert.Equal(ImportResult.CompletedSuccessfully, updater.Process())
-        Dim history = New XPCollection(Of MBSImportHistory)(New UnitOfWork).Single()
+        Dim history = New XPCollection(Of MBSImportHistory)(New UnitOfWork).Single(Function(h) h.ImportType = kind)
         Assert.Equal({"January 2024", kind, Nothing}, {history.FileDate, history.ImportType, history.ItemsUpdated?.ToString})
         Assert.Equal("Needs to update Products & Services with MBS January 2024.", updater.MessageForUpdate())
-        Assert.Equal(1, updater.UpdateItems())
+        Assert.Equal(updated, updater.UpdateItems())
         Assert.Equal("", updater.MessageForUpdate())
         Return progress
     End Function
@@ -117,27 +117,35 @@ Public Class UpdaterTests
     Public Sub MbsUpdaterImportsTheLatestScheduleAndUpdatesItems()
         Using site As New FtpSite
             site.AddZip("MBS", "202312.zip", "mbs.xml", MbsRow("1", "1", "1"))
-            site.AddZip("MBS", "202401.zip", "mbs.xml", MbsRow("23", "41.40", "35.20"), MbsRow("104", "90.35", ""))
+            site.AddZip("MBS", "202401.zip", "mbs.xml", MbsRow("23", "41.40", "35.20"), MbsRow("104", "90.35", ""), MbsRow("105", "", ""))
             File.WriteAllText(Path.Combine(site.Root, "MBS", "notes.txt"), "")
             File.WriteAllText(Path.Combine(docs, "mbs.zip"), "old")
             File.WriteAllText(Path.Combine(docs, "mbs.xml"), "old")
             Dim stale As New UnitOfWork
             Dim cleared As New MBS(stale) With {.ItemNum = "99999"}
             stale.CommitChanges()
-            Store("00023", "", "00200")
+            Store("00023", "", "00200", "00105")
 
             Assert.Equal({"Remove old zip file ...", "Remove old MBS file ...", "Download new file ...", "Extract MBS file from zip ...", "Clear MBS data table ...",
-                          "Importing new records ...", "Saving to database ...", "Updating Products & Services ..."}, Walk(New MBSUpdater(site.Url, "u", "p"), "MBS"))
-            Assert.Equal({"00023=41.40", "00104=90.35"}, New XPCollection(Of MBS)(New UnitOfWork).Select(Function(m) m.ItemNum & "=" & m.ScheduleFee))
+                          "Importing new records ...", "Saving to database ...", "Updating Products & Services ..."}, Walk(New MBSUpdater(site.Url, "u", "p"), "MBS", 2))
+            Assert.Equal({"00023=41.40", "00104=90.35", "00105="}, New XPCollection(Of MBS)(New UnitOfWork).Select(Function(m) m.ItemNum & "=" & m.ScheduleFee))
             Assert.Equal({41.4D, 35.2D, 1D}, Fees("00023"))
             Assert.Equal({1D, 0D, 1D}, Fees(""))
             Assert.Equal({1D, 0D, 1D}, Fees("00200"))
+            ' A fee that is empty is taken as zero.
+            Assert.Equal({0D, 0D, 1D}, Fees("00105"))
 
-            ' The server is gone: nothing is listed and nothing downloaded, so there is no zip to extract.
+            ' The server is gone: nothing is listed and nothing downloaded, so the import stops there.
             site.Dispose()
             Dim gone As New MBSUpdater(site.Url, "u", "p")
             Assert.Equal("", gone.MessageForUpdate())
-            Assert.Equal(ImportResult.ErrorExtractingZip, gone.Process())
+            Assert.Equal(ImportResult.ErrorDownloadingFile, gone.Process())
+            ' Items are still updated from the schedule, with no history record to mark.
+            Dim priced As New UnitOfWork
+            priced.FindObject(Of Items)(Items.Fields.ItemCode = "00023").MBSScheduleFee = 1
+            priced.CommitChanges()
+            Assert.Equal(2, gone.UpdateItems())
+            Assert.Equal({41.4D, 35.2D, 1D}, Fees("00023"))
         End Using
     End Sub
 
@@ -148,9 +156,13 @@ Public Class UpdaterTests
             site.AddZip("DVA", "202311.zip", "dva.xml", {"DV09", "G1", "1", "Old"})
             File.WriteAllText(Path.Combine(docs, "dva.zip"), "old")
             Store("DV01", "", "DV99")
+            ' An MBS import of the same month is not the DVA one.
+            Dim mbsImport As New UnitOfWork
+            Dim unused As New MBSImportHistory(mbsImport) With {.FileDate = "January 2024", .ImportType = "MBS", .ItemsUpdated = Now}
+            mbsImport.CommitChanges()
 
             Assert.Equal({"Remove old zip file ...", "Download new file ...", "Extract DVA file from zip ...", "Clear DVA data table ...",
-                          "Importing new records ...", "Saving to database ...", "Updating Products & Services ..."}, Walk(New DVAUpdater(site.Url, "u", "p"), "DVA"))
+                          "Importing new records ...", "Saving to database ...", "Updating Products & Services ..."}, Walk(New DVAUpdater(site.Url, "u", "p"), "DVA", 1))
             ' A fee that is not a number is stored as 0 and kept in front of the description.
             Assert.Equal({"DV01=55.10 Consult", "DV02=0.00 (N/A) Travel"}, New XPCollection(Of DVAAlliedHealthItems)(New UnitOfWork).Select(Function(d) $"{d.ItemNum}={d.Fee:0.00} {d.ItemDescription}"))
             Assert.Equal({1D, 0D, 55.1D}, Fees("DV01"))
@@ -167,12 +179,11 @@ Public Class UpdaterTests
     Public Sub MbsItemNumbersArePaddedAndANonNumericOneStopsTheImport()
         Using site As New FtpSite
             site.AddZip("MBS", "202401.zip", "mbs.xml", MbsRow("7", "1", ""), MbsRow("12345", "1", ""), MbsRow("023", "1", ""))
-            site.AddZip("MBS", "202402.zip", "mbs.xml", MbsRow("7", "1", ""), MbsRow("7A", "1", ""))
-            ' 202402.zip, last in the listing, fails and leaves the table empty; without it 202401.zip is the latest.
-            Assert.Equal(ImportResult.ErrorWhenLoadingNewFile, New MBSUpdater(site.Url, "u", "p").Process())
-            Assert.Empty(New XPCollection(Of MBS)(New UnitOfWork))
-            File.Delete(Path.Combine(site.Root, "MBS", "202402.zip"))
             Assert.Equal(ImportResult.CompletedSuccessfully, New MBSUpdater(site.Url, "u", "p").Process())
+            Assert.Equal({"00007", "00023", "12345"}, New XPCollection(Of MBS)(New UnitOfWork).Select(Function(m) m.ItemNum).OrderBy(Function(n) n))
+            ' 202402.zip, now the latest, fails part way and leaves the schedule as it was.
+            site.AddZip("MBS", "202402.zip", "mbs.xml", MbsRow("7", "1", ""), MbsRow("7A", "1", ""))
+            Assert.Equal(ImportResult.ErrorWhenLoadingNewFile, New MBSUpdater(site.Url, "u", "p").Process())
             Assert.Equal({"00007", "00023", "12345"}, New XPCollection(Of MBS)(New UnitOfWork).Select(Function(m) m.ItemNum).OrderBy(Function(n) n))
         End Using
     End Sub

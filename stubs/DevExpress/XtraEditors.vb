@@ -608,7 +608,8 @@ Namespace DevExpress.XtraEditors
         Inherits BaseEdit
 
         Private ReadOnly _combo As New ComboBox With {.Dock = DockStyle.Fill, .DropDownStyle = ComboBoxStyle.DropDown}
-        Private _lastIndex As Integer = -1
+        ''' <summary>The item last selected: SelectedIndexChanged fires when the selection moves off it, not when the list changes.</summary>
+        Private _selectedItem As Object
 
         Public Event SelectedIndexChanged As EventHandler
 
@@ -658,14 +659,13 @@ Namespace DevExpress.XtraEditors
                 Updating -= 1
             End Try
             ' A change of the list alone raises no SelectedIndexChanged.
-            _lastIndex = SelectedIndex
         End Sub
 
         Protected Overrides Sub OnEditValueChanged(oldValue As Object)
             MyBase.OnEditValueChanged(oldValue)
-            Dim i = SelectedIndex
-            If i <> _lastIndex Then
-                _lastIndex = i
+            Dim item = If(SelectedIndex >= 0, EditValue, Nothing)
+            If Not Object.Equals(item, _selectedItem) Then
+                _selectedItem = item
                 RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
             End If
         End Sub

@@ -2,6 +2,8 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports DevExpress.Xpo
 Imports myPractice.Data
+Imports System.Net
+Imports System.Net.Sockets
 
 ''' <summary>
 ''' Plays the user at the screen: on each ClaimDetails form that opens, takes the steps in turn, one
@@ -90,3 +92,13 @@ Public MustInherit Class PracticeTest
         Return New XPCollection(Of MedicareClaimHistory)(New UnitOfWork)
     End Function
 End Class
+
+Friend Module Loopback
+    ''' <summary>A port on 127.0.0.1 that nothing listens on now, for a server a test starts.</summary>
+    Function FreePort() As Integer
+        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+    End Function
+End Module

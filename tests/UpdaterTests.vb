@@ -17,10 +17,7 @@ Friend NotInheritable Class FtpSite
     Private ReadOnly server As Process
 
     Public Sub New()
-        Dim probe As New TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        Dim port = CType(probe.LocalEndpoint, IPEndPoint).Port
-        probe.Stop()
+        Dim port = Loopback.FreePort()
         Url = "ftp://127.0.0.1:" & port
         server = Process.Start(New ProcessStartInfo("/usr/bin/python3", $"-m pyftpdlib -i 127.0.0.1 -p {port} -d {Root} -u u -P p") With {.UseShellExecute = False, .RedirectStandardError = True})
         server.BeginErrorReadLine()

@@ -54,22 +54,19 @@ Public Class WebTests
         Assert.Contains(group.providers, Function(p) p.providerNumber = "4401234A" AndAlso p.name = "Jo Physio")
 
         ' A service that is down answers "Service Unavailable", which neither call takes for success.
-        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        probe.Start()
-        Dim host = $"http://127.0.0.1:{CType(probe.LocalEndpoint, Net.IPEndPoint).Port}/"
-        probe.Stop()
+        Dim host = $"http://127.0.0.1:{Loopback.FreePort()}/"
         Using down As New Net.HttpListener
             down.Prefixes.Add(host)
             down.Start()
-            Dim answering = Task.Run(Sub()
-                                         For Each reply In {1, 2}
-                                             Dim context = down.GetContext()
-                                             Dim body = Text.Encoding.UTF8.GetBytes("Service Unavailable")
-                                             context.Response.StatusCode = 503
-                                             context.Response.OutputStream.Write(body, 0, body.Length)
-                                             context.Response.Close()
-                                         Next
-                                     End Sub)
+            Task.Run(Sub()
+                         For Each reply In {1, 2}
+                             Dim context = down.GetContext()
+                             Dim body = Text.Encoding.UTF8.GetBytes("Service Unavailable")
+                             context.Response.StatusCode = 503
+                             context.Response.OutputStream.Write(body, 0, body.Length)
+                             context.Response.Close()
+                         Next
+                     End Sub)
             Example.Program.PutSettings(host, "Certificates", Environment.GetEnvironmentVariable("CLAIMING_CERT_THUMBPRINT"))
             Assert.Equal("Service Unavailable", PelvaRio.Main.ProviderAdd(Practice.Provider))
             Assert.Equal("Service Unavailable", PelvaRio.Main.ProviderUpdate(Practice.Provider))

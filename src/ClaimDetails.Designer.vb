@@ -685,10 +685,10 @@ Partial Class ClaimDetails
         Me.ItemTimeEdit.DisplayFormat.FormatString = "HH:mm"
         Me.ItemTimeEdit.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.ItemTimeEdit.Name = "ItemTimeEdit"
-        InitializeComponentPart2()
-        InitializeComponentPart3()
-        InitializeComponentPart4()
-        InitializeComponentPart5()
+        InitializeItemColumns()
+        InitializeEditors()
+        InitializeLayoutGroups()
+        InitializeFormLayout()
     End Sub
 
 End Class

@@ -5,7 +5,7 @@ Partial Class ClaimDetails
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart5()
+    Private Sub InitializeFormLayout()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ClaimDetails))
         Me.LayoutControlItem66.Location = New System.Drawing.Point(0, 24)
         Me.LayoutControlItem66.Name = "LayoutControlItem66"

@@ -105,14 +105,14 @@ Partial Public Class ClaimDetails
     ''' when the provider is explicitly asked to validate.
     ''' </summary>
     Private Sub SetValidationRule()
-        Dim myVerName As New CustomValidationRule With {.ErrorText = "Name fields cannot contain brackets." & vbCrLf & "Hyphens & apostrophes cannot be followed or preceeded by a space.", .ErrorType = DevExpress.XtraEditors.DXErrorProvider.ErrorType.Critical}
+        Dim nameRule As New CustomValidationRule With {.ErrorText = "Name fields cannot contain brackets." & vbCrLf & "Hyphens & apostrophes cannot be followed or preceeded by a space.", .ErrorType = DevExpress.XtraEditors.DXErrorProvider.ErrorType.Critical}
         Me.DxValidationProvider1.ValidationMode = ValidationMode.Manual
-        Me.DxValidationProvider1.SetValidationRule(PatientNameFamily, myVerName)
-        Me.DxValidationProvider1.SetValidationRule(PatientNameFirst, myVerName)
-        Me.DxValidationProvider1.SetValidationRule(PatientAliasFamily, myVerName)
-        Me.DxValidationProvider1.SetValidationRule(PatientAliasFirst, myVerName)
-        Me.DxValidationProvider1.SetValidationRule(ClaimantNameFamily, myVerName)
-        Me.DxValidationProvider1.SetValidationRule(ClaimantNameFirst, myVerName)
+        Me.DxValidationProvider1.SetValidationRule(PatientNameFamily, nameRule)
+        Me.DxValidationProvider1.SetValidationRule(PatientNameFirst, nameRule)
+        Me.DxValidationProvider1.SetValidationRule(PatientAliasFamily, nameRule)
+        Me.DxValidationProvider1.SetValidationRule(PatientAliasFirst, nameRule)
+        Me.DxValidationProvider1.SetValidationRule(ClaimantNameFamily, nameRule)
+        Me.DxValidationProvider1.SetValidationRule(ClaimantNameFirst, nameRule)
     End Sub
 
 

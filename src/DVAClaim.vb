@@ -65,12 +65,12 @@ Public Class DVAClaim
                 End If
             End With
             'Get Appointment Details
-            Dim AppointmentGenreric As Appointments = Nothing
+            Dim invoiceAppointment As Appointments = Nothing
             ' Keeps the appointment of the last line that has one. Lines without their own
             ' appointment use it.
             For Each iitem In invoice.InvoicesItems
                 If iitem.Appointment IsNot Nothing Then
-                    AppointmentGenreric = iitem.Appointment
+                    invoiceAppointment = iitem.Appointment
                 End If
             Next iitem
             With items
@@ -81,23 +81,23 @@ Public Class DVAClaim
                     If Not String.IsNullOrEmpty(invItem.InvoiceItemCode) Then
                         Dim it As New item With {._ItemDescriptionMP = invItem.InvoiceItemDescription, ._ItemNettPriceMP = invItem.ItemNettPrice}
                         'GET BILLING ITEMS PROPERTIES
-                        Dim bi As MBS = UOW.GetObjectByKey(Of MBS)(invItem.InvoiceItemCode)
-                        If Not IsNothing(bi) Then
-                            it.itemNumber = bi.ItemNum
+                        Dim mbsItem As MBS = UOW.GetObjectByKey(Of MBS)(invItem.InvoiceItemCode)
+                        If Not IsNothing(mbsItem) Then
+                            it.itemNumber = mbsItem.ItemNum
                             ' Location type picks the benefit: "R" gives Benefit85, "H" gives
                             ' Benefit75, and anything else gives Benefit85.
                             Select Case location.type
                                 Case "R"
-                                    it.chargeAmount = bi.Benefit85
+                                    it.chargeAmount = mbsItem.Benefit85
                                 Case "H"
-                                    it.chargeAmount = bi.Benefit75
+                                    it.chargeAmount = mbsItem.Benefit75
                                 Case Else   'not expected to occur
-                                    it.chargeAmount = bi.Benefit85
+                                    it.chargeAmount = mbsItem.Benefit85
                             End Select
                             'SET LINE PROPERTIES in usaage OF ANY ONE APPOINTMENT
 
                             If IsNothing(invItem.Appointment) Then
-                                it._Appointment = AppointmentGenreric
+                                it._Appointment = invoiceAppointment
                             Else
                                 it._Appointment = UOW.GetObjectByKey(Of Appointments)(invItem.Appointment.AppointmentGUID)
                             End If
@@ -110,16 +110,16 @@ Public Class DVAClaim
                             If IsNothing(_ItemReferral) AndAlso Not IsNothing(it._Appointment.AppointmentReferralGUID) Then
                                 _ItemReferral = UOW.GetObjectByKey(Of myPractice.Data.Referral)(it._Appointment.AppointmentReferralGUID.ReferralGUID)
                             End If
-                            it._ItemDescriptionMBS = bi.Description
+                            it._ItemDescriptionMBS = mbsItem.Description
                             it._ScheduledFeeMBS = it.chargeAmount
 
                             it._Referral = _ItemReferral
                             'CHECK i APPOINTMENT BEEN PAID ALREADy
-                            Dim _AppointmentPaidResult As String = AppointmentPreviouslyClaimed(it._Appointment)
+                            Dim previousClaim As String = AppointmentPreviouslyClaimed(it._Appointment)
                             ' Any non-empty text means the appointment was already claimed, and
                             ' the whole preparation stops.
-                            If _AppointmentPaidResult.Length > 0 Then
-                                resultMessage = $"Appointment {it._Appointment.AppointmentStartTime.ToString} has already been claimed.{vbNewLine}" & _AppointmentPaidResult
+                            If previousClaim.Length > 0 Then
+                                resultMessage = $"Appointment {it._Appointment.AppointmentStartTime.ToString} has already been claimed.{vbNewLine}" & previousClaim
                                 Return -1
                             End If
                             it._InvoiceGUID = invoice.GLGUID

@@ -38,11 +38,11 @@ Public Class Main
 
     Private Shared Function AccessToken(authGroupId As Integer) As String
 
-        Dim _claimingOAuthResult As ClaimingOAuthResult = Nothing
+        Dim oAuthResult As ClaimingOAuthResult = Nothing
 
         If (_claimingOAuthDictionary.ContainsKey(authGroupId)) Then
             'check for expiration....e.g. only give AccessToken once an hour
-            _claimingOAuthResult = _claimingOAuthDictionary(authGroupId)
+            oAuthResult = _claimingOAuthDictionary(authGroupId)
             ' Removing the entry first lets the Add below always succeed, because Dictionary.Add
             ' throws on a duplicate key. A Nothing result is cached too, so the next call sees
             ' Nothing and requests a fresh token.
@@ -50,7 +50,7 @@ Public Class Main
         End If
 
         ' A cached token is reused until its expiry time has passed, then replaced.
-        If _claimingOAuthResult Is Nothing OrElse _claimingOAuthResult.expiry < DateTime.Now Then
+        If oAuthResult Is Nothing OrElse oAuthResult.expiry < DateTime.Now Then
 
             'get new one
 
@@ -61,27 +61,27 @@ Public Class Main
                     ' Every active license is requested in turn, so with several active licenses
                     ' the token from the last one in the list is the one kept.
                     For Each authGroupLicense As AuthGroupLicense In medicareLicense.authGroupLicenses
-                        If authGroupLicense.active Then _claimingOAuthResult = WebMethods.GetAccessToken(authGroupLicense.clientid, authGroupLicense.clientsecret)
+                        If authGroupLicense.active Then oAuthResult = WebMethods.GetAccessToken(authGroupLicense.clientid, authGroupLicense.clientsecret)
                     Next
                 Else
 
-                    _claimingOAuthResult = WebMethods.GetAccessToken("YOUR_CLIENT_ID", "YOUR_CLIENT_SECRET")
+                    oAuthResult = WebMethods.GetAccessToken("YOUR_CLIENT_ID", "YOUR_CLIENT_SECRET")
                 End If
             Else
                 Dim medicareLicense As MedicareLicense = JsonConvert.DeserializeObject(Of MedicareLicense)(MedicareLicense.Decrypt(Utils.GetMedicareLicense()))
                 For Each authGroupLicense As AuthGroupLicense In medicareLicense.authGroupLicenses
-                    If authGroupLicense.id = authGroupId Then _claimingOAuthResult = WebMethods.GetAccessToken(authGroupLicense.clientid, authGroupLicense.clientsecret)
+                    If authGroupLicense.id = authGroupId Then oAuthResult = WebMethods.GetAccessToken(authGroupLicense.clientid, authGroupLicense.clientsecret)
                 Next
             End If
         End If
 
-        _claimingOAuthDictionary.Add(authGroupId, _claimingOAuthResult)
+        _claimingOAuthDictionary.Add(authGroupId, oAuthResult)
 
         ' Callers get an empty token rather than an exception when no license matched or the
         ' request returned nothing.
-        If _claimingOAuthResult Is Nothing Then Return ""
+        If oAuthResult Is Nothing Then Return ""
 
-        Return _claimingOAuthResult.access_token
+        Return oAuthResult.access_token
 
     End Function
 
@@ -93,10 +93,10 @@ Public Class Main
     ''' <remarks></remarks>
     Private Shared Function ClaimingComAccessMethod() As String
 
-        Dim cap As String = ""
+        Dim accessMethod As String = ""
 
         'look for a doctor-specific setting first
-        Dim applyServiceTypeFromRegistry = True
+        Dim applyAccessMethodFromRegistry = True
         ' Precondition: a Users row with this UserID must exist, because the first item is read
         ' without a count check. A personal certificate is used only when the user opts out of the
         ' business certificate and has a thumbprint set.
@@ -107,19 +107,19 @@ Public Class Main
             If userCollection(0).UseBusinessMedicareCertificate Or String.IsNullOrEmpty(userCollection(0).UserMedicareCertificateThumbprint) Then
 
             Else
-                cap = "Certificates"
-                applyServiceTypeFromRegistry = False
+                accessMethod = "Certificates"
+                applyAccessMethodFromRegistry = False
             End If
 
         End If
 
-        If applyServiceTypeFromRegistry Then cap = Utils.GetClaimingComAccessMethod()
+        If applyAccessMethodFromRegistry Then accessMethod = Utils.GetClaimingComAccessMethod()
 
         ' Any value other than "Certificates", including an empty string, makes POST and the other
         ' calls use access tokens.
-        If cap Is Nothing Then cap = "Certificates"
+        If accessMethod Is Nothing Then accessMethod = "Certificates"
 
-        Return cap
+        Return accessMethod
 
     End Function
 
@@ -132,7 +132,7 @@ Public Class Main
     ''' <remarks></remarks>
     Private Shared Function MedicareCertificateThumbPrint() As String
 
-        Dim mct As String = ""
+        Dim thumbprint As String = ""
 
         'look for a doctor-specific setting first
         Dim applyMedicareCertificateFromRegistry = True
@@ -143,7 +143,7 @@ Public Class Main
             If userCollection(0).UseBusinessMedicareCertificate Or String.IsNullOrEmpty(userCollection(0).UserMedicareCertificateThumbprint) Then
 
             Else
-                mct = userCollection(0).UserMedicareCertificateThumbprint
+                thumbprint = userCollection(0).UserMedicareCertificateThumbprint
                 applyMedicareCertificateFromRegistry = False
             End If
 
@@ -151,9 +151,9 @@ Public Class Main
 
         ' The empty default is what makes MedicareCertificateFound return False when no thumbprint
         ' is configured.
-        If applyMedicareCertificateFromRegistry Then mct = MPLicense.Config.GetRegistryValue("MedicareCertificateThumbPrint", "")  'msut return blank if not found
+        If applyMedicareCertificateFromRegistry Then thumbprint = MPLicense.Config.GetRegistryValue("MedicareCertificateThumbPrint", "")  'msut return blank if not found
 
-        Return mct
+        Return thumbprint
 
     End Function
 
@@ -171,7 +171,7 @@ Public Class Main
     ''' Returns True only when the chain validated with no errors and the subject names the claiming
     ''' service host.
     ''' </summary>
-    Private Shared Function AcceptAllCertifications(sender As Object, certification As X509Certificate, chain As X509Chain, sslPolicyErrors As SslPolicyErrors) As Boolean
+    Private Shared Function AcceptClaimingServiceCertificate(sender As Object, certification As X509Certificate, chain As X509Chain, sslPolicyErrors As SslPolicyErrors) As Boolean
 
         If sslPolicyErrors <> SslPolicyErrors.None Then Return False
 
@@ -197,12 +197,12 @@ Public Class Main
 
         Dim returnedString As String = ""
 
-        'Set the cap to the current settings
-        Dim capRegKey As String = ClaimingComAccessMethod()
+        'Set the access method to the current settings
+        Dim accessMethod As String = ClaimingComAccessMethod()
 
-        If capRegKey = "Certificates" Then
+        If accessMethod = "Certificates" Then
             'Tell .net framework to accept only the claiming service certificate
-            ServicePointManager.ServerCertificateValidationCallback = New RemoteCertificateValidationCallback(AddressOf AcceptAllCertifications)
+            ServicePointManager.ServerCertificateValidationCallback = New RemoteCertificateValidationCallback(AddressOf AcceptClaimingServiceCertificate)
 
             Dim cert As X509Certificate = CertificateManager.GetCert(MedicareCertificateThumbPrint)
 
@@ -552,10 +552,10 @@ Public Class Main
         Dim url As String = String.Format("{0}claim/{1}?auth_group={2}", WebMethods.BaseURL(), claimID, authGroupID)
         Dim responseString As String = ""
 
-        ' Set the cap to the current settings
-        Dim capRegKey As String = ClaimingComAccessMethod()
+        ' Set the access method to the current settings
+        Dim accessMethod As String = ClaimingComAccessMethod()
 
-        If capRegKey = "Certificates" Then
+        If accessMethod = "Certificates" Then
 
             ' The certificate check comes before the ID checks, so a missing certificate throws
             ' even when the IDs are also missing.
@@ -648,9 +648,9 @@ Public Class Main
         Dim url As String = WebMethods.BaseURL & "auth_group/list"
         Dim responseString As String = ""
 
-        ' Set the cap to the current settings
-        Dim capRegKey As String = ClaimingComAccessMethod()
-        If capRegKey = "Certificates" Then
+        ' Set the access method to the current settings
+        Dim accessMethod As String = ClaimingComAccessMethod()
+        If accessMethod = "Certificates" Then
             Dim cert As X509Certificate = CertificateManager.GetCert(MedicareCertificateThumbPrint)
 
             If IsNothing(cert) Then

@@ -254,8 +254,8 @@ Public Class MedicareBase
     ''' </summary>
     Friend Function GetProvider(locationID As Integer, ByRef resultMessage As String) As Integer
         With provider
-            Dim AllowLocationSelection As Boolean = False
-            Dim AllowAuthGroupSelection As Boolean = False
+            Dim providerFound As Boolean = False
+            Dim authGroupFound As Boolean = False
             Dim ProvQuery As New XPCollection(Of ProviderDetails)(UOW, CriteriaOperator.And(New CriteriaOperator() {
                                 ProviderDetails.Fields.User = invoice.GLPractitionerID,
                                 ProviderDetails.Fields.Location = invoice.GLLocationID,
@@ -289,17 +289,17 @@ Public Class MedicareBase
                     If type.Equals("VAA") Or type.Equals("DVA") Then
                         .payee = prov.ProviderNumber
                     End If
-                    AllowLocationSelection = True
+                    providerFound = True
                     If Not IsNothing(prov.MedicareAuthGroup) Then
                         _authgroup = prov.MedicareAuthGroup.AuthGroupId
-                        AllowAuthGroupSelection = True
+                        authGroupFound = True
                     End If
                 End If
             Next
             ' This second pass runs only when no record matched the locationID argument. That
             ' can happen when locationID differs from invoice.GLLocationID, since the query
             ' used the invoice's location.
-            If Not AllowLocationSelection Then
+            If Not providerFound Then
                 'Not location specific, select base service location instead
                 For Each prov In ProvQuery
                     If prov.Location.LocationID = 100 Then
@@ -307,10 +307,10 @@ Public Class MedicareBase
                         If type.Equals("VAA") Or type.Equals("DVA") Then
                             .payee = prov.ProviderNumber
                         End If
-                        AllowLocationSelection = True
+                        providerFound = True
                         If Not IsNothing(prov.MedicareAuthGroup) Then
                             _authgroup = prov.MedicareAuthGroup.AuthGroupId
-                            AllowAuthGroupSelection = True
+                            authGroupFound = True
                         End If
                     End If
                 Next
@@ -318,10 +318,10 @@ Public Class MedicareBase
             End If
             ' A missing provider number is reported before a missing auth group. Servicing,
             ' payee and _authgroup may already be set even when -1 is returned.
-            If Not AllowLocationSelection Then
+            If Not providerFound Then
                 resultMessage = MedicareBase.strNoProviderIDFound
                 Return -1
-            ElseIf Not AllowAuthGroupSelection Then
+            ElseIf Not authGroupFound Then
                 resultMessage = MedicareBase.strNoAuthGroupIDFound
                 Return -1
             End If

@@ -57,12 +57,12 @@ Public Class MedicareClaim
                     .first = Me.invoice.Client.FirstName
                 End With
             End With
-            Dim location As Integer = Me.invoice.GLLocationID
-            If GetProvider(location, resultMessage) = -1 Then
+            Dim locationID As Integer = Me.invoice.GLLocationID
+            If GetProvider(locationID, resultMessage) = -1 Then
                 Return -1
             End If
             With Me.location
-                Dim thislocation As myPractice.Data.Locations = UOW.GetObjectByKey(Of myPractice.Data.Locations)(location)
+                Dim thislocation As myPractice.Data.Locations = UOW.GetObjectByKey(Of myPractice.Data.Locations)(locationID)
                 If Not IsNothing(thislocation) Then .name = thislocation.Location
             End With
             ' Ends holding the appointment of the last invoice item that has one, and items
@@ -160,7 +160,7 @@ Public Class MedicareClaim
             result = Main.POST(url, json, _authgroup)
             _claimResult = JsonConvert.DeserializeObject(Of ClaimingResults.ClaimResult)(result)
             Dim sbmsg As New System.Text.StringBuilder
-            Dim errorCount As Integer = 0
+            Dim transactionResult As Integer = 0
             ' The checks run in order and the first match decides: a non-empty errors list,
             ' then status INVALID, then FORBIDDEN, then no status with claimId 0. Anything
             ' else counts as success, including another status with claimId 0.
@@ -173,30 +173,30 @@ Public Class MedicareClaim
                     sbmsg.Append("Message: ")
                     sbmsg.AppendLine(aRecord.message)
                 Next
-                errorCount = -1
+                transactionResult = -1
             ElseIf Not IsNothing(_claimResult.status) AndAlso _claimResult.status = "INVALID" Then
                 sbmsg.AppendLine("Claim not Processed: Errors were encountered - Status = INVALID")
                 sbmsg.AppendLine(_claimResult.message)
-                errorCount = -1
+                transactionResult = -1
             ElseIf Not IsNothing(_claimResult.status) AndAlso _claimResult.status = "FORBIDDEN" Then
                 sbmsg.AppendLine("Claim not Processed: Errors were encountered - Status = FORBIDDEN")
                 sbmsg.AppendLine("License Mismatch. Please check that the installed license has the correct AuthGroupID and Minor ID.")
-                errorCount = -1
+                transactionResult = -1
             ElseIf IsNothing(_claimResult.status) AndAlso _claimResult.claimId = 0 Then
                 sbmsg.Append("Message: ")
                 sbmsg.AppendLine(_claimResult.message)
-                errorCount = -1
+                transactionResult = -1
             Else
                 'Process OK
                 sbmsg.Append("ClaimID: ")
                 sbmsg.AppendLine(_claimResult.claimId.ToString)
                 sbmsg.Append("Message: ")
                 sbmsg.AppendLine(_claimResult.message)
-                errorCount = 0
+                transactionResult = 0
             End If
             ' Failure discards the unit of work's pending changes and success records the
             ' result. An exception inside the Try skips both.
-            If errorCount <> 0 Then
+            If transactionResult <> 0 Then
                 'there were errors - revert all changes made during processing
                 UOW.DropChanges()
             Else
@@ -204,7 +204,7 @@ Public Class MedicareClaim
                 Me.RecordResult()
             End If
             ResultMessage = sbmsg.ToString
-            Return errorCount
+            Return transactionResult
         Catch ex As Exception
             ResultMessage = ex.Message
             Return -1

@@ -43,12 +43,12 @@ Public Class VAAClaim
                 .dva.disabilityInd = If(Me.invoice.Client.DVACardType = "W", "Y", "N")
                 .dva.disability = Me.invoice.Client.DVADisability
             End With
-            Dim location As Integer = Me.invoice.GLLocationID
-            If GetProvider(location, resultMessage) = -1 Then
+            Dim locationID As Integer = Me.invoice.GLLocationID
+            If GetProvider(locationID, resultMessage) = -1 Then
                 Return -1
             End If
             With Me.location
-                Dim thislocation As myPractice.Data.Locations = UOW.GetObjectByKey(Of myPractice.Data.Locations)(location)
+                Dim thislocation As myPractice.Data.Locations = UOW.GetObjectByKey(Of myPractice.Data.Locations)(locationID)
                 If Not IsNothing(thislocation) Then
                     .name = thislocation.Location
                     ' The location type is needed later, because KM items are refused when it
@@ -167,7 +167,7 @@ Public Class VAAClaim
             result = Main.POST(url, json, _authgroup)
             _claimResult = JsonConvert.DeserializeObject(Of ClaimingResults.ClaimResult)(result)
             Dim sbmsg As New System.Text.StringBuilder
-            Dim errorCount As Integer = 0
+            Dim transactionResult As Integer = 0
             ' Same classification order as ProcessMedicare, and the first matching branch
             ' decides. A non-null status other than INVALID or FORBIDDEN counts as success.
             If Not IsNothing(_claimResult.errors) AndAlso _claimResult.errors.Count > 0 Then
@@ -179,30 +179,30 @@ Public Class VAAClaim
                     sbmsg.Append("Message: ")
                     sbmsg.AppendLine(aRecord.message)
                 Next
-                errorCount = -1
+                transactionResult = -1
             ElseIf Not IsNothing(_claimResult.status) AndAlso _claimResult.status = "INVALID" Then
                 sbmsg.AppendLine("Claim not Processed: Errors were encountered - Status = INVALID")
                 sbmsg.AppendLine(_claimResult.message)
-                errorCount = -1
+                transactionResult = -1
             ElseIf Not IsNothing(_claimResult.status) AndAlso _claimResult.status = "FORBIDDEN" Then
                 sbmsg.AppendLine("Claim not Processed: Errors were encountered - Status = FORBIDDEN")
                 sbmsg.AppendLine("License Mismatch. Please check that the installed license has the correct AuthGroupID and Minor ID.")
-                errorCount = -1
+                transactionResult = -1
             ElseIf IsNothing(_claimResult.status) AndAlso _claimResult.claimId = 0 Then
                 sbmsg.Append("Message: ")
                 sbmsg.AppendLine(_claimResult.message)
-                errorCount = -1
+                transactionResult = -1
             Else
                 'Process OK
                 sbmsg.Append("ClaimID: ")
                 sbmsg.AppendLine(_claimResult.claimId.ToString)
                 sbmsg.Append("Message: ")
                 sbmsg.AppendLine(_claimResult.message)
-                errorCount = 0
+                transactionResult = 0
             End If
             ' Failure drops the unit of work's pending changes and success records the result.
             ' An exception inside the Try skips both.
-            If errorCount <> 0 Then
+            If transactionResult <> 0 Then
                 'there were errors - revert all changes made during processing
                 UOW.DropChanges()
             Else
@@ -210,7 +210,7 @@ Public Class VAAClaim
                 Me.RecordResult()
             End If
             ResultMessage = sbmsg.ToString
-            Return errorCount
+            Return transactionResult
         Catch ex As Exception
             ResultMessage = ex.Message
             Return -1

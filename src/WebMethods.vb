@@ -143,20 +143,20 @@ Public Class WebMethods
     ''' left out when absent.
     ''' </summary>
     Private Shared Function WhoAmI(ByVal rootObject As ClaimingComAu.RootObject) As String
-        Dim stream As New System.Text.StringBuilder
+        Dim text As New System.Text.StringBuilder
 
-        stream.Append("Vendor Id: " & rootObject.vendor.id & vbCrLf)
-        stream.Append("Vendor Name: " & rootObject.vendor.name & vbCrLf)
-        For Each function1 As String In rootObject.vendor.functions
-            stream.Append("Vendor Function: " & function1 & vbCrLf)
+        text.Append("Vendor Id: " & rootObject.vendor.id & vbCrLf)
+        text.Append("Vendor Name: " & rootObject.vendor.name & vbCrLf)
+        For Each vendorFunction As String In rootObject.vendor.functions
+            text.Append("Vendor Function: " & vendorFunction & vbCrLf)
         Next
 
         If Not IsNothing(rootObject.authGroup) Then
-            stream.Append("AuthGroup Id: " & rootObject.authGroup.id & vbCrLf)
-            stream.Append("AuthGroup Name: " & rootObject.authGroup.name & vbCrLf)
-            stream.Append("AuthGroup MinorID: " & rootObject.authGroup.minorID & vbCrLf)
+            text.Append("AuthGroup Id: " & rootObject.authGroup.id & vbCrLf)
+            text.Append("AuthGroup Name: " & rootObject.authGroup.name & vbCrLf)
+            text.Append("AuthGroup MinorID: " & rootObject.authGroup.minorID & vbCrLf)
         End If
-        Return stream.ToString
+        Return text.ToString
     End Function
 
     ''' <summary>

@@ -340,8 +340,7 @@ Partial Public Class ClaimDetails
                 ' A White Card client without the indicator is always blocked, with no option to
                 ' continue.
                 If PatientDvaDisabilityInd.Checked = False Then
-                    Dim rc As DialogResult
-                    rc = XtraMessageBox.Show("Claim not Processed: DVA Card Type Mismatch" & Environment.NewLine &
+                    XtraMessageBox.Show("Claim not Processed: DVA Card Type Mismatch" & Environment.NewLine &
                                              "Field in error: dva.disabilityindicator" & Environment.NewLine &
                                              "Message: This patient is a White Card Holder. The Disability Indicator and" & Environment.NewLine &
                                              "Disability field must be entered in the DVA tab to be able to be processed." & Environment.NewLine &
@@ -353,8 +352,7 @@ Partial Public Class ClaimDetails
             ' This runs after the card type checks, including when the user chose to continue. The
             ' disability text must be non-blank and at most 100 characters.
             If PatientDvaDisabilityInd.Checked = True AndAlso (String.IsNullOrWhiteSpace(PatientDvaDisability.Text) OrElse PatientDvaDisability.Text.Length > 100) Then
-                Dim rc As DialogResult
-                rc = XtraMessageBox.Show("Claim not Processed: Missing Value" & Environment.NewLine &
+                XtraMessageBox.Show("Claim not Processed: Missing Value" & Environment.NewLine &
                                              "Field in error: dva.disability" & Environment.NewLine &
                                              "Message: Disability field must be entered when dva.DisabilityIndicator field is checked." & Environment.NewLine &
                                              "This can be saved into the Client record for future use.", "DVA Disability", MessageBoxButtons.OK)
@@ -368,7 +366,7 @@ Partial Public Class ClaimDetails
                     ' Case order matters. Age 14 is always blocked, age 15 to 20 asks the user to
                     ' confirm, and age 21 or over needs no claimant.
                     Case Is < 15
-                        Dim rc = XtraMessageBox.Show("Client is less than 15 years. Please add a claimant.", "No claimant entered", MessageBoxButtons.OK)
+                        XtraMessageBox.Show("Client is less than 15 years. Please add a claimant.", "No claimant entered", MessageBoxButtons.OK)
                         Return False
                     Case Is < 21
                         Dim rc As DialogResult

@@ -32,8 +32,6 @@ Public Module ClaimingTest
         Try
             Using response = DirectCast(request.GetResponse(), HttpWebResponse)
 
-                Dim dataLength As Int64 = response.ContentLength
-
                 Dim reader As New IO.StreamReader(response.GetResponseStream())
 
                 Dim responseFromServer As String = reader.ReadToEnd()
@@ -69,9 +67,9 @@ Public Module ClaimingTest
         it.itemNumber = "00104"
         bulkBilling.items.Add(it)
         ' Ignoring nulls keeps unset claim fields out of the JSON instead of sending them as null.
-        Dim x = JsonConvert.SerializeObject(bulkBilling, Formatting.Indented, New JsonSerializerSettings With {.NullValueHandling = NullValueHandling.Ignore})
-        Console.WriteLine(x)
-        Dim result As ClaimingResults.ClaimResult = JsonConvert.DeserializeObject(Of ClaimingResults.ClaimResult)(POST(MPLicense.Config.GetRegistryValue("ClaimingTestHost", "http://demo.claiming.com.au/") & "claim?key=YOUR_API_KEY", x))
+        Dim json = JsonConvert.SerializeObject(bulkBilling, Formatting.Indented, New JsonSerializerSettings With {.NullValueHandling = NullValueHandling.Ignore})
+        Console.WriteLine(json)
+        Dim result As ClaimingResults.ClaimResult = JsonConvert.DeserializeObject(Of ClaimingResults.ClaimResult)(POST(MPLicense.Config.GetRegistryValue("ClaimingTestHost", "http://demo.claiming.com.au/") & "claim?key=YOUR_API_KEY", json))
         Console.WriteLine(result.claimId)
         Console.WriteLine(result.message)
     End Sub

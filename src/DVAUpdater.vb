@@ -180,8 +180,8 @@ Public Class DVAUpdater
             RaiseEvent ProgressUpdated("Saving to database ...")
             Uow.CommitChanges()
 
-            Dim updatedMBS As New myPractice.Data.MBSImportHistory(Uow)
-            With updatedMBS
+            Dim importHistory As New myPractice.Data.MBSImportHistory(Uow)
+            With importHistory
                 .ImportedByUser = MPLicense.Config.GetUserID
                 ' Capped at 20 characters. UpdateItems finds this row by FileDate = LatestFile, so
                 ' longer names would not match.
@@ -219,22 +219,22 @@ Public Class DVAUpdater
         ProductsUpdated = 0
         'loop
         For Each i As Items In itemsCollection
-            Dim dva As DVAAlliedHealthItems = Uow.GetObjectByKey(Of DVAAlliedHealthItems)(i.ItemCode)
-            If Not IsNothing(dva) Then
+            Dim dvaItem As DVAAlliedHealthItems = Uow.GetObjectByKey(Of DVAAlliedHealthItems)(i.ItemCode)
+            If Not IsNothing(dvaItem) Then
                 ProductsUpdated += 1
-                i.DVAFee = dva.Fee
+                i.DVAFee = dvaItem.Fee
             End If
         Next
 
         If LatestFile <> "" Then
             'Get history record, mark as updated
-            Dim row As XPCollection(Of MBSImportHistory) = New XPCollection(Of MBSImportHistory)(Uow,
+            Dim history As XPCollection(Of MBSImportHistory) = New XPCollection(Of MBSImportHistory)(Uow,
                                                     (MBSImportHistory.Fields.FileDate = LatestFile) And
                                                     (MBSImportHistory.Fields.ImportType = "DVA"))
 
-            If Not IsNothing(row) AndAlso row.Count > 0 Then
-                row(0).ItemsUpdated = Now
-                row(0).UpdatedByUser = MPLicense.Config.GetUserID
+            If Not IsNothing(history) AndAlso history.Count > 0 Then
+                history(0).ItemsUpdated = Now
+                history(0).UpdatedByUser = MPLicense.Config.GetUserID
             End If
         End If
         Uow.CommitChanges()
@@ -286,12 +286,12 @@ Public Class DVAUpdater
 
         Dim latestDVA = LatestFile
         If LatestFile <> "" Then
-            Dim row As XPCollection(Of MBSImportHistory) = New XPCollection(Of MBSImportHistory)(historyUow,
+            Dim history As XPCollection(Of MBSImportHistory) = New XPCollection(Of MBSImportHistory)(historyUow,
                                                 (MBSImportHistory.Fields.FileDate = latestDVA) And
                                                 (MBSImportHistory.Fields.ImportType = "DVA"))
 
-            If Not IsNothing(row) AndAlso row.Count > 0 Then
-                If row(0).ItemsUpdated.ToString = "" Then
+            If Not IsNothing(history) AndAlso history.Count > 0 Then
+                If history(0).ItemsUpdated.ToString = "" Then
                     reply = "Needs to update Products & Services with MBS " & latestDVA & "."
                 End If
             Else
@@ -311,7 +311,7 @@ Public Class DVAUpdater
     ''' </summary>
     Public Function CheckFileToImport() As String Implements IUpdater.CheckFileToImport
 
-        Dim folder As String = ""
+        Dim fileMonth As String = ""
         Try
             Dim ftpListRequest As System.Net.FtpWebRequest
             ftpListRequest = System.Net.FtpWebRequest.Create(FTPSite)
@@ -324,7 +324,7 @@ Public Class DVAUpdater
             Dim line As String = sr.ReadLine()
             While line IsNot Nothing
                 If line.ToLower.EndsWith("zip") AndAlso IsNumeric(Left(line, 6)) Then
-                    folder = Left(line, 6)
+                    fileMonth = Left(line, 6)
                 End If
                 line = sr.ReadLine()
             End While
@@ -333,17 +333,16 @@ Public Class DVAUpdater
             ftpListRequest = Nothing
         Catch ex As Exception
             ' Listing errors are swallowed, and an empty result is returned.
-            Dim dummy = ex.Message
             'unable to read the website
         End Try
 
-        If folder <> "" Then
-            'convert folder YYYYMM to 'Month' 'YYYY'
-            Dim iMonth = Convert.ToInt32(Right(folder, 2))
-            folder = CultureInfo.CurrentCulture.DateTimeFormat.GetMonthName(iMonth) & " " & Left(folder, 4)
+        If fileMonth <> "" Then
+            'convert YYYYMM to 'Month' 'YYYY'
+            Dim iMonth = Convert.ToInt32(Right(fileMonth, 2))
+            fileMonth = CultureInfo.CurrentCulture.DateTimeFormat.GetMonthName(iMonth) & " " & Left(fileMonth, 4)
         End If
 
-        Return folder
+        Return fileMonth
     End Function
     ''' <summary>
     ''' Only a non-empty result is cached, so while nothing is found, every read lists the FTP

@@ -121,7 +121,7 @@ Public Class MBSUpdater
                 End If
                 ' A value of 23 is stored as "00023". A value that is not numeric throws and ends
                 ' the whole import, leaving the previous rows.
-                newMBS.ItemNum = Format(CType(dr(0), Integer), "00000").ToString
+                newMBS.ItemNum = Format(CType(dr(0), Integer), "00000")
                 newMBS.SubItemNum = dr(1).ToString
                 newMBS.ItemStartDate = dr(2).ToString
                 newMBS.ItemEndDate = dr(3).ToString
@@ -198,18 +198,18 @@ Public Class MBSUpdater
     Public Property FileDate As String Implements IUpdater.FileDate
     Public Function UpdateItems() As Integer Implements IUpdater.UpdateItems
         RaiseEvent ProgressUpdated("Updating Products & Services ...")
-        Dim Items As New XPCollection(Of myPractice.Data.Items)(Uow, New BinaryOperator(myPractice.Data.Items.Fields.ItemCode, "", BinaryOperatorType.NotEqual))
+        Dim itemsCollection As New XPCollection(Of myPractice.Data.Items)(Uow, New BinaryOperator(myPractice.Data.Items.Fields.ItemCode, "", BinaryOperatorType.NotEqual))
         ProductsUpdated = 0
-        For Each Item As Items In Items
-            Dim MBS = Uow.GetObjectByKey(Of MBS)(Item.ItemCode)
-            If Not IsNothing(MBS) Then
+        For Each product As Items In itemsCollection
+            Dim mbsItem = Uow.GetObjectByKey(Of MBS)(product.ItemCode)
+            If Not IsNothing(mbsItem) Then
                 ProductsUpdated += 1
                 ' An empty or non-numeric fee or benefit is taken as zero.
-                Item.MBSScheduleFee = If(IsNumeric(MBS.ScheduleFee), CType(MBS.ScheduleFee, Decimal), 0)
-                If Not IsNumeric(MBS.Benefit85) Then
-                    Item.MBSBenefit85 = 0
+                product.MBSScheduleFee = If(IsNumeric(mbsItem.ScheduleFee), CType(mbsItem.ScheduleFee, Decimal), 0)
+                If Not IsNumeric(mbsItem.Benefit85) Then
+                    product.MBSBenefit85 = 0
                 Else
-                    Item.MBSBenefit85 = CType(MBS.Benefit85, Decimal)
+                    product.MBSBenefit85 = CType(mbsItem.Benefit85, Decimal)
                 End If
             End If
         Next
@@ -279,7 +279,7 @@ Public Class MBSUpdater
     End Function
 
     Public Function CheckFileToImport() As String Implements IUpdater.CheckFileToImport
-        Dim tFileDate = ""
+        Dim fileMonth = ""
         Try
             ' An ftp address yields an FtpWebRequest. ListDirectory returns names only, one per
             ' line.
@@ -288,25 +288,24 @@ Public Class MBSUpdater
             request.Method = WebRequestMethods.Ftp.ListDirectory
             request.KeepAlive = False
             Dim reader As StreamReader = New StreamReader(request.GetResponse.GetResponseStream)
-            Dim i = reader.ReadLine()
-            While Not i Is Nothing
+            Dim line = reader.ReadLine()
+            While Not line Is Nothing
                 ' Only the last zip name in the listing that starts with six digits is kept, and
                 ' only those six characters, read as a year and a month.
-                If i.ToLower.EndsWith("zip") AndAlso IsNumeric(Left(i, 6)) Then tFileDate = Left(i, 6)
-                i = reader.ReadLine()
+                If line.ToLower.EndsWith("zip") AndAlso IsNumeric(Left(line, 6)) Then fileMonth = Left(line, 6)
+                line = reader.ReadLine()
             End While
             reader.Close()
             reader = Nothing
             request = Nothing
         Catch ex As Exception
             ' Any FTP error results in an empty string, which callers treat as no file available.
-            Dim errormessage = ex.Message
         End Try
-        If tFileDate <> "" Then
+        If fileMonth <> "" Then
             ' "202407" becomes "July 2024" under an English culture. That text is the key for the
             ' import history and is parsed back into a file name and a date elsewhere.
-            tFileDate = System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.GetMonthName(Convert.ToInt32(Right(tFileDate, 2))) + " " + Left(tFileDate, 4)
+            fileMonth = System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.GetMonthName(Convert.ToInt32(Right(fileMonth, 2))) + " " + Left(fileMonth, 4)
         End If
-        Return tFileDate
+        Return fileMonth
     End Function
 End Class

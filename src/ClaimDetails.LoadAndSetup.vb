@@ -568,9 +568,7 @@ Partial Public Class ClaimDetails
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
 
-        Dim isValid As Boolean = True
-
-        isValid = DxValidationProvider1.Validate() AndAlso ValidateFields()
+        Dim isValid As Boolean = DxValidationProvider1.Validate() AndAlso ValidateFields()
 
         If isValid Then
             isValid = ValidateNumber()

@@ -25,15 +25,15 @@ Public Class MedicareClaim
         Try
             Me.invoice = PaymentDetails.Invoice
             Me.payment = PaymentDetails.GLRecord
-            Dim IsNull As Boolean = True
+            Dim noDateOfBirth As Boolean = True
             Dim appt As myPractice.Data.Appointments
             If Not IsNothing(Me.invoice.Client.DateOfBirth) Then
                 ' A date of birth equal to Date.MinValue is treated as not entered.
                 If Not Me.invoice.Client.DateOfBirth.Equals(Date.MinValue) Then
-                    IsNull = False
+                    noDateOfBirth = False
                 End If
             End If
-            If IsNull Then
+            If noDateOfBirth Then
                 resultMessage = "No Date of Birth entered for the Patient. Please add the Clients D.O.B. before attempting to process a claim."
                 Return -1
             End If

@@ -31,7 +31,7 @@ Public Class ClaimFlowTests
         Assert.All(rows, Sub(r)
                              Assert.Equal(claimId, r.ClaimID)
                              Assert.Equal(Practice.AuthGroupId, r.AuthGroupID)
-                             Assert.Equal(If(payMethod = "VAA", "VAA", If(payMethod = "DVA", "DVA", payMethod)), r.ClaimType)
+                             Assert.Equal(payMethod, r.ClaimType)
                          End Sub)
         Assert.Equal(Enumerable.Range(1, itemCount), rows.Select(Function(r) r.ItemIndex).OrderBy(Function(i) i))
     End Sub
